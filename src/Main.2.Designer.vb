@@ -1,0 +1,56 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SaveFileDialog1 As SaveFileDialog
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents FileMenuItem As ToolStripMenuItem
+    Friend WithEvents FileOpenMenuItem As ToolStripMenuItem
+    Friend WithEvents FileSaveMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents FileSetupMenuItem As ToolStripMenuItem
+    Friend WithEvents SetupViewMenuItem As ToolStripMenuItem
+    Friend WithEvents SetupSaveMenuItem As ToolStripMenuItem
+    Friend WithEvents SetupUserMenuItem As ToolStripMenuItem
+    Friend WithEvents SetupLoadFactoryMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents FileExitMenuItem As ToolStripMenuItem
+    Friend WithEvents CaptureMenuItem As ToolStripMenuItem
+    Friend WithEvents TriggerModeMenuItem As ToolStripMenuItem
+    Friend WithEvents KeyboardModeMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents UploadFromGunMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewTrialsMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewGraphMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewStatisticsMenuItem As ToolStripMenuItem
+    Friend WithEvents OptionsMenuItem As ToolStripMenuItem
+    Friend WithEvents OptionsSetupMenuItem As ToolStripMenuItem
+    Friend WithEvents HelpMenuItem As ToolStripMenuItem
+    Friend WithEvents HelpContentsMenuItem1 As ToolStripMenuItem
+    Friend WithEvents HelpAboutMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents PortStatusLabel As ToolStripStatusLabel
+    Friend WithEvents SaveStatusLabel As ToolStripStatusLabel
+    Friend WithEvents FilterTypeStatusLabel As ToolStripStatusLabel
+    Friend WithEvents TrialCommentStatusLabel As ToolStripStatusLabel
+    Friend WithEvents StatusStrip2 As StatusStrip
+    Friend WithEvents StatusStatusLabel As ToolStripStatusLabel
+    Friend WithEvents InputUnitsStatusLabel As ToolStripStatusLabel
+    Friend WithEvents DataTypeStatusLabel As ToolStripStatusLabel
+    Friend WithEvents Buffer2StatusLabel1 As ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel1 As ToolStripStatusLabel
+    Friend WithEvents TrialNameStatusLabel As ToolStripStatusLabel
+    Friend WithEvents Buffer1StatusLabel1 As ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel9 As ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel3 As ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel2 As ToolStripStatusLabel
+    Friend WithEvents TrialsMenuItem As ToolStripMenuItem
+    Friend WithEvents TrialsViewMenuItem As ToolStripMenuItem
+    Friend WithEvents GraphMenuItem As ToolStripMenuItem
+    Friend WithEvents GraphViewMenuItem As ToolStripMenuItem
+    Friend WithEvents StatsMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents EditGraphMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,52 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GraphPrintGraphMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintStatisticsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RalsatoToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents OpenDataToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveDataToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RecordTriggerToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RecordKeyboardToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RecordUploadToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ShowTrialsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ShowGraphToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ShowStatsToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditGraphToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EditTableToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents StatsViewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatsSetupMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReadCoordinatesToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents HelpIndexMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LoadUserCustomMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeleteTrialsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteFromGraphMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteFromMemoryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteFromDiskMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditCommentsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StatLoadListMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatSaveListMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TransposeMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents LoadUserDefaultsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveUserDefaultsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StatusStripContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GoToSetupOptionsMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
