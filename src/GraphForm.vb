@@ -456,8 +456,8 @@ Public Class GraphForm
                 Graph.PeAnnotation.Table.Y = grphRect.Bottom - (25 + Graph.PeData.Subsets * graphLegendLineSize)
 
                 'Set current global values equal to default location.
-                graphCurrentLegendTableX = (grphRect.Right - Graph.PeAnnotation.Table.X) / (grphRect.Right - grphRect.Left)
-                graphCurrentLegendTableY = (grphRect.Bottom - Graph.PeAnnotation.Table.Y) / (grphRect.Bottom - grphRect.Top)
+                graphCurrentLegendTableX = (grphRect.Right - Graph.PeAnnotation.Table.X) / grphRect.Right
+                graphCurrentLegendTableY = (grphRect.Bottom - Graph.PeAnnotation.Table.Y) / grphRect.Bottom
             Else
                 'Initialize the location of the legend 
                 Graph.PeAnnotation.Table.X = grphRect.Right - (graphCurrentLegendTableX * grphRect.Right)
@@ -1095,8 +1095,8 @@ Public Class GraphForm
                         Graph.PeFunction.Reinitialize()
                         Dim grphRect As Rectangle = Graph.PeFunction.GetRectGraph
 
-                        graphCurrentLegendTableX = (grphRect.Right - Graph.PeAnnotation.Table.X) / (grphRect.Right - grphRect.Left)
-                        graphCurrentLegendTableY = (grphRect.Bottom - Graph.PeAnnotation.Table.Y) / (grphRect.Right - grphRect.Left)
+                        graphCurrentLegendTableX = (grphRect.Right - Graph.PeAnnotation.Table.X) / grphRect.Right
+                        graphCurrentLegendTableY = (grphRect.Bottom - Graph.PeAnnotation.Table.Y) / grphRect.Bottom
                     End If
 
 

@@ -146,7 +146,7 @@ setWidth:
                         'draw first and second lines of column headings then centered
                         For i = 0 To checkedCount - 1
 
-                            s = StatsList.StatHeader1Text(checkedColList(i))
+                            s = Stats.StatsList.StatHeader1Text(checkedColList(i))
                             strTextWidth = g.MeasureString(s, prnTableHeadingFont).Width
 
                             If strTextWidth > (newStrStartWidth - strStdMargin) Then
@@ -887,7 +887,7 @@ CommentPrint:
                         ' Defers a comment to the next page when it will not fit below locY. A
                         ' comment estimated taller than a whole page is started anyway; otherwise
                         ' it would be deferred on every page and never print.
-                        If estimatedHeight > (prnPageHeight - locY) And estimatedHeight < prnPageHeight Then
+                        If estimatedHeight > (prnMaxPageLoc - locY) And estimatedHeight < prnPageHeight Then
                             Exit For
                         End If
 
@@ -953,9 +953,9 @@ CommentPrint:
 
                                     locY += textHeightStart
 
-                                    ' Once locY reaches the page height, the remaining lines of
-                                    ' this comment are not drawn.
-                                    If locY >= prnPageHeight Then Exit For
+                                    ' Once locY reaches the last usable position, the remaining
+                                    ' lines of this comment are not drawn.
+                                    If locY >= prnMaxPageLoc Then Exit For
 
                                 End If
 

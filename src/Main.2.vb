@@ -206,6 +206,7 @@ Partial Public Class Main
                     Exit Sub
                 ElseIf response = Windows.Forms.DialogResult.Yes Then
                     'Call this form to save the tests settings
+                    If Me.Stats.StatsSetup Is Nothing OrElse Me.Stats.StatsSetup.IsDisposed Then Me.Stats.StatsSetup = New StatisticsSetupForm(Me, Me.Stats)
                     Me.Stats.StatsSetup.SaveUser(True)
                 End If
             End If
@@ -394,6 +395,7 @@ Partial Public Class Main
 
             'Setup Serial Port variables
             SerialPort1.NewLine = Chr(13)
+            SerialPort1.BaudRate = CInt(Config.SerialPortBaudRate)
             SerialPort1.ReadTimeout = 10
             ' Code page 1252 is single-byte, so each received byte becomes one char. The default
             ' ASCII encoding would turn bytes above 127 into '?'.

@@ -296,8 +296,8 @@ Partial Public Class Main
                                 Else
                                     CopyName = "Copy " & (selectInsertCount + 1).ToString & " of " & TrialData(TrialData.Length - 1).fileName
                                 End If
-                                UpdateTrialName(SelectTrialClipboard(i), CopyName)
-                                MarkTrialChanged(SelectTrialClipboard(i), True)
+                                UpdateTrialName(TrialData.Length - 1, CopyName)
+                                MarkTrialChanged(TrialData.Length - 1, True)
                             Next
                             ' The count rises once per paste, not once per trial. All trials
                             ' pasted together share the same number.

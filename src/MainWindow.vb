@@ -85,7 +85,9 @@ Partial Public Class Main
             If response = Windows.Forms.DialogResult.Yes Then
                 ' Only Yes replaces Config with a new default instance. PreviousConfig is not
                 ' touched.
+                Dim profile As FilterConfigDatum = Config.FilterProfile
                 Config = New SetupConfig
+                Config.FilterProfile = profile
                 ' The active setup name now shows the factory default file name in the status
                 ' strip.
                 configActiveFileNameText = configFactoryDefaultFileNameText

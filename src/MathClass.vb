@@ -1063,8 +1063,8 @@ Public Class MathClass
 
         ' Distance is a running sum of areas under a parabola through three consecutive speed
         ' samples, taken one interval at a time. At least three samples are needed. Unit codes
-        ' outside 1 to 4 leave both factors at 0, so distance after index 2 and all acceleration
-        ' values become 0.
+        ' outside 1 to 4 leave both factors at 0, so all distance and acceleration values
+        ' become 0.
         Try
             Select Case trial.displayUnitsIndex
                 Case 1 'MPH
@@ -1104,9 +1104,9 @@ Public Class MathClass
             yinterval(0) = trial.procData(0)
             yinterval(1) = trial.procData(1)
             yinterval(2) = trial.procData(2)
-            distsum = distsum + CalcAreaUnderQuadraticCurve(xinterval, yinterval, trial.procTimeLine(0), trial.procTimeLine(1))
+            distsum = distsum + CalcAreaUnderQuadraticCurve(xinterval, yinterval, trial.procTimeLine(0), trial.procTimeLine(1)) * distunitconversionfactor
             trial.procDist(1) = distsum
-            distsum = distsum + CalcAreaUnderQuadraticCurve(xinterval, yinterval, trial.procTimeLine(1), trial.procTimeLine(2))
+            distsum = distsum + CalcAreaUnderQuadraticCurve(xinterval, yinterval, trial.procTimeLine(1), trial.procTimeLine(2)) * distunitconversionfactor
             trial.procDist(2) = distsum
 
             'calc distance travelled using current and next point.
@@ -1345,7 +1345,7 @@ Public Class MathClass
     Private Function GenCoef_LP12(ByVal fParms As filterParms) As Double()
         ' Translated from http://www.musicdsp.org/files/Audio-EQ-Cookbook.txt
 
-        ReDim GenCoef_LP12(4)
+        Dim coef(4) As Double
 
         Try
             Dim b0, b1, b2, a0, a1, a2, alpha As Double
@@ -1371,11 +1371,11 @@ Public Class MathClass
             b2 = (aA * (Omega ^ 2.0))
 
             ' output stage
-            GenCoef_LP12(0) = (0.5 * (-a2)) / a0
-            GenCoef_LP12(1) = (0.5 * (-a1)) / a0
-            GenCoef_LP12(2) = (0.5 * (b2)) / a0
-            GenCoef_LP12(3) = (0.5 * (b1)) / a0
-            GenCoef_LP12(4) = (0.5 * (b0)) / a0
+            coef(0) = (0.5 * (-a2)) / a0
+            coef(1) = (0.5 * (-a1)) / a0
+            coef(2) = (0.5 * (b2)) / a0
+            coef(3) = (0.5 * (b1)) / a0
+            coef(4) = (0.5 * (b0)) / a0
 
         Catch ex As Exception
             log.LogException(ex)
@@ -1383,7 +1383,7 @@ Public Class MathClass
 
         ' If an exception is logged, the array comes back with the coefficients set so far and
         ' zeros for the rest.
-        Return GenCoef_LP12
+        Return coef
     End Function
 
 End Class

@@ -321,6 +321,7 @@ Partial Public Class SetupForm
             ' A missing or locked file throws here, before the inner Try, so it is only logged and
             ' the function returns False.
             reader = New IO.FileStream(xmlPath, IO.FileMode.Open)
+            Dim profile As FilterConfigDatum = Main.Config.FilterProfile
             Try
                 ' Create an XmlSerializer for the SetupConfig type.
                 serializer = New XmlSerializer(GetType(SetupConfig))
@@ -344,8 +345,9 @@ Partial Public Class SetupForm
                 Main.Config = New SetupConfig
                 configActiveFileNameText = configFactoryDefaultFileNameText
             Finally
-                ' Close the FileStream.
+                ' Close the FileStream; the processing profile is carried onto the new Config.
                 reader.Close()
+                Main.Config.FilterProfile = profile
             End Try
             Return True
         Catch Excep As Exception
@@ -482,7 +484,9 @@ Partial Public Class SetupForm
         Try
             If MessageBox.Show("This will overwrite current settings.  Continue?", "Load Factory Defaults", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 ' No file is read; factory defaults are whatever a new SetupConfig holds.
+                Dim profile As FilterConfigDatum = Main.Config.FilterProfile
                 Main.Config = New SetupConfig
+                Main.Config.FilterProfile = profile
                 configActiveFileNameText = configFactoryDefaultFileNameText
                 PopulateSetupForm()
             End If

@@ -44,6 +44,7 @@ Friend Class TrialDatum
     ''' filter type from it.
     ''' </summary>
     Sub New(ByRef owner As Main)
+        mainForm = owner
         If owner.Config.ATSIIGunUsed Then
             samplerate = owner.Config.ATSIIGunRate
             ' In either branch, a zero rate leaves timePeriod at 0 rather than dividing by zero.
