@@ -14,6 +14,9 @@ Public Class LogHandler
     ''' file keeps being appended to.
     ''' </summary>
     Private logEntryCounter As Integer
+    Friend Enum severity As Integer
+        WARNING_MESSAGE = LogType.Info
+    End Enum
 
     Public Sub New(ByRef main As Main)
         Me.mainForm = main
