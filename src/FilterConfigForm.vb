@@ -504,8 +504,8 @@ Public Class FilterConfigForm
                 'defaults
                 myfilterprofile = New FilterConfigDatum
 
-                ' Repopulating disables Save, so OK after a factory reset does not send the
-                ' defaults to config unless another change follows.
+                ' Used as current at once, as a loaded profile is.
+                config.FilterProfile = myfilterprofile
                 PopulateProfileFormData()
             End If
 
@@ -517,8 +517,8 @@ Public Class FilterConfigForm
     End Sub
 
     ''' <summary>
-    ''' Control values are not copied. A profile picked with Load Profile has already been sent to
-    ''' config.
+    ''' Control values are not copied. A profile picked with Load Profile or Factory has already
+    ''' been sent to config.
     ''' </summary>
     Private Sub CancelButton1_Click(sender As Object, e As EventArgs) Handles CancelButton1.Click
         Me.Close()

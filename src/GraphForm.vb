@@ -2396,7 +2396,7 @@ Public Class GraphForm
         Try
             ' While ALT is held, the zoom becomes horizontal only with the other zoom style, and
             ' ZoomSelectionMode goes False, so the next zoom is averaged in Graph_PeZoomIn.
-            If e.KeyValue = Keys.Menu AndAlso mainForm.GetModKeyState = 2 AndAlso ReadCoordinatesActive = False Then 'The ALT-Key is being pressed
+            If e.KeyCode = Keys.Menu AndAlso mainForm.GetModKeyState = 2 AndAlso ReadCoordinatesActive = False Then 'The ALT-Key is being pressed
                 'Change the zoom Selection mode to zoom in and zoom out 
                 ZoomSelectionMode = False
                 Graph.PeUserInterface.Allow.Zooming = AllowZooming.Horizontal                       'Allows horizontal zoom
@@ -2413,7 +2413,7 @@ Public Class GraphForm
     Private Sub GraphForm_KeyUp(sender As Object, e As KeyEventArgs) Handles MyBase.KeyUp
         Try
             ' Releasing ALT restores normal two-axis zoom and hides the zoom box annotations.
-            If e.KeyValue = Keys.Menu Then 'The ALT-Key is released
+            If e.KeyCode = Keys.Menu Then 'The ALT-Key is released
                 'Turn ON zoom Selection mode  
                 ZoomSelectionMode = True
                 Graph.PeUserInterface.Allow.Zooming = AllowZooming.HorzAndVert     'Allows both horizontal and vertical zoom

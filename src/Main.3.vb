@@ -70,12 +70,12 @@ Partial Public Class Main
             ' Lone Shift, Ctrl and Alt presses leave early so they do not reach the reset at
             ' the end. Holding Alt for the next key would otherwise clear the armed log key
             ' before that key arrives.
-            If e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.ControlKey Or e.KeyValue = Keys.Menu Then
+            If e.KeyCode = Keys.ShiftKey Or e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.Menu Then
                 '"Return" here to not clear Log key pressed first
                 Exit Sub
             End If
 
-            Select Case e.KeyValue
+            Select Case e.KeyCode
                 Case Keys.L
                     If GetModKeyState() = ModKeyStates.Alt Then
                         If logKeyArmed = False Then
@@ -150,7 +150,7 @@ Partial Public Class Main
                 ' Only keys not listed in the cases above are forwarded to KeyHandler. The
                 ' listed letters end here whatever the modifier state.
                 Case Else
-                    KeyHandler(e.KeyValue)
+                    KeyHandler(e.KeyCode)
 
             End Select
 
@@ -703,7 +703,7 @@ Partial Public Class Main
 
         Try
             'only processor change if user caused event
-            If TrialsSelectComboBox.Focused Then
+            If Not TrialSelectComboBoxRemoteSelect Then
                 Dim selector As ToolStripComboBox = CType(sender, ToolStripComboBox)
                 Dim selArray(0) As Integer
                 ' A single-element array carries the chosen row. SelectTrial takes the same

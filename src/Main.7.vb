@@ -716,7 +716,9 @@ Partial Public Class Main
             activeTrialIndex = trialindex
             ' Assigning only on a mismatch means a change handler that calls back here with the
             ' same index finds the combos already matching, so the calls do not nest further.
+            TrialSelectComboBoxRemoteSelect = True
             If TrialsSelectComboBox.SelectedIndex <> trialindex Then TrialsSelectComboBox.SelectedIndex = trialindex
+            TrialSelectComboBoxRemoteSelect = False
             If EditGraphComboBox.SelectedIndex <> trialindex Then EditGraphComboBox.SelectedIndex = trialindex
             If EditTableComboBox.SelectedIndex <> trialindex Then EditTableComboBox.SelectedIndex = trialindex
             Trials.ActivateTrial(trialindex)

@@ -161,11 +161,13 @@ Partial Public Class Main
 				' Combo box items are removed in reverse for the same reason as the array, because
 				' RemoveAt shifts later items down; the three boxes must stay index-aligned with
 				' TrialData.
+				TrialSelectComboBoxRemoteSelect = True
 				For curritem = seltrialarray.Length - 1 To 0 Step -1
 					TrialsSelectComboBox.Items.RemoveAt(seltrialarray(curritem))
 					EditGraphComboBox.Items.RemoveAt(seltrialarray(curritem))
 					EditTableComboBox.Items.RemoveAt(seltrialarray(curritem))
 				Next curritem
+				TrialSelectComboBoxRemoteSelect = False
 			End If
 
 			' calc combobox Width

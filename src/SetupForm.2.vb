@@ -232,8 +232,7 @@ Partial Public Class SetupForm
                 Call SaveConfig()
             End If
 
-            ' This runs even when CheckSetupChanged was False. displayUnitsChanged keeps whatever
-            ' an earlier CheckSetupChanged call left in it.
+            ' CheckSetupChanged above has just set displayUnitsChanged.
             If displayUnitsChanged = True Then              'Display Units have changed 
                 'Change the data for all existing trials to match the new Display Units
                 Dim index As Integer
@@ -463,6 +462,10 @@ Partial Public Class SetupForm
         '   Used to determine if the Save warning should be issued
 
         Try
+            ' OK and Apply read this flag to decide whether stored trials are converted, so it is
+            ' set before any early return below.
+            displayUnitsChanged = DisplayUnitsComboBox.SelectedIndex <> Me.Main.Config.DisplayUnitsIndex - 1
+
             'Compare ATSII Gun Check
             If ATSIIGunTypeRadioButton.Checked <> Me.Main.Config.ATSIIGunUsed Then
                 Return True                             'It's Different
@@ -493,10 +496,7 @@ Partial Public Class SetupForm
             End If
 
             'Compare Display Units
-            If DisplayUnitsComboBox.SelectedIndex <> Me.Main.Config.DisplayUnitsIndex - 1 Then
-                ' This flag is what OK and Apply read to decide whether stored trials are
-                ' converted. It is set only here, when this comparison is reached.
-                displayUnitsChanged = True
+            If displayUnitsChanged Then
                 Return True                             'There are changes
             End If
 
@@ -532,18 +532,17 @@ Partial Public Class SetupForm
 
             'Check Radar Units
             Select Case RadarUnitsComboBox.SelectedIndex
-                ' The combo index and the stored RadarUnitsIndex are not paired by adding one. 0
-                ' pairs with 1, 1 with 2, 2 with 4 and 3 with 3.
-                Case 1                             'Feet per Second
+                ' The stored RadarUnitsIndex is the combo index plus one, as SaveConfig stores it.
+                Case 1                             'Kilometers per Hour
                     If Me.Main.Config.RadarUnitsIndex <> 2 Then
                         Return True                         'Radar Units have changed
                     End If
                 Case 2                             'Meters per Second
-                    If Me.Main.Config.RadarUnitsIndex <> 4 Then
+                    If Me.Main.Config.RadarUnitsIndex <> 3 Then
                         Return True                         'Radar Units have changed
                     End If
-                Case 3                             'Kilometers per Hour
-                    If Me.Main.Config.RadarUnitsIndex <> 3 Then
+                Case 3                             'Knots
+                    If Me.Main.Config.RadarUnitsIndex <> 4 Then
                         Return True                         'Radar Units have changed
                     End If
                 Case 0                             'Miles per Hour

@@ -9,8 +9,9 @@ Partial Public Class SetupForm
 
     ''' <summary>
     ''' Copies the control values into Main.Config without writing a file; SaveSetupFile calls this
-    ''' before WriteConfig. If a timer text box holds non-numeric text, CInt throws, the exception
-    ''' is only logged, and every field after that point keeps its old value.
+    ''' before WriteConfig while the dialog is shown. If a timer text box holds non-numeric text,
+    ''' CInt throws, the exception is only logged, and every field after that point keeps its old
+    ''' value.
     ''' </summary>
     Friend Sub SaveConfig()
         Try
@@ -443,8 +444,9 @@ Partial Public Class SetupForm
 
     Friend Sub SaveSetupFile(Optional filename As String = "")
         Try
-            ' Must come before WriteConfig so the file holds what the form shows.
-            SaveConfig()
+            ' While the dialog is shown the file holds what the form shows; from the main menu
+            ' the form is hidden and Main.Config is saved as it is.
+            If Visible Then SaveConfig()
             WriteConfig(filename)
         Catch Excep As Exception
             log.LogException(Excep)

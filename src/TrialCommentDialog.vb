@@ -38,7 +38,8 @@ Public Class TrialCommentDialog
     ''' </summary>
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
         Try
-            Dim comment As String = String.Join(vbCrLf, CommentTextBox.Lines)
+            ' Blank lines are left out: the .rad reader skips them, so they would upset its line count.
+            Dim comment As String = String.Join(vbCrLf, CommentTextBox.Lines.Where(Function(l) l.Trim() <> ""))
             ' A Nothing comment compares equal to "", so opening and closing an empty comment
             ' changes nothing.
             If comment <> main.TrialData(tidx).trialComment Then

@@ -35,7 +35,7 @@ Partial Public Class TrialGraphEditForm
     ''' </summary>
     Private Sub TrialGraphEditForm_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
-            If e.KeyValue = Keys.Menu Then
+            If e.KeyCode = Keys.Menu Then
                 e.SuppressKeyPress = True   'needed to keep from showing menu
                 ZoomSelectionMode = False
                 Graph.PeUserInterface.Allow.ZoomInterfaceOnly = ZoomInterfaceOnly.Yes
@@ -53,7 +53,7 @@ Partial Public Class TrialGraphEditForm
     ''' </summary>
     Private Sub TrialGraphEditForm_KeyUp(sender As Object, e As KeyEventArgs) Handles MyBase.KeyUp
         Try
-            If e.KeyValue = Keys.Menu Then
+            If e.KeyCode = Keys.Menu Then
                 e.SuppressKeyPress = True 'needed to keep from showing menu
                 Graph.PeAnnotation.Show = False
                 Graph.PeUserInterface.Allow.ZoomInterfaceOnly = ZoomInterfaceOnly.No

@@ -836,7 +836,7 @@ Public Class TrialsForm
                     If isAcceleration = True Then
                         For i As Integer = 0 To firstsample - 1
                             .inclPoint(firstsample - 1 - i) = True
-                            .sampleNum(firstsample - 1 - i) = i
+                            .sampleNum(firstsample - 1 - i) = firstsample - 1 - i
                             .procTimeLine(firstsample - 1 - i) = (firstsample - 1 - i) * .timePeriod
                             Dim tempsum As Single = 0
                             For j As Integer = 0 To IndexArray.Length - 1
