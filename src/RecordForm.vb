@@ -128,7 +128,7 @@ Public Class RecordForm
                                 "on this computer.  If the selected port is being used " & vbCrLf & _
                                 "by another program, close that program and retry or" & vbCrLf & _
                                 "move to another port.",
-                                SerialPort1.PortName & " Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                Main.SerialPort1.PortName & " Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
 
             ReceiveTimer.Interval = Main.Config.timerDataReceiveInterval
@@ -1219,6 +1219,7 @@ Public Class RecordForm
     ''' <param name="value"></param>
     ''' <remarks></remarks>
     Private Sub SetSaveMode(ByVal value As Integer)
+        Dim receiving As Boolean = PauseReceive()
         Try
             Dim response As New MessageResponseDatum
             ' 0 is Off, 1 Auto and 2 Prompt, matching the values UpdateSaveModeStatus decodes.
@@ -1237,6 +1238,7 @@ Public Class RecordForm
         Catch ex As Exception
             log.LogException(ex)
         End Try
+        If receiving Then ReceiveTimer.Start()
     End Sub
 
     ''' <summary>
@@ -1276,6 +1278,7 @@ Public Class RecordForm
     ''' <param name="value"></param>
     ''' <remarks></remarks>
     Private Sub SetOverWriteMode(ByVal value As Integer)
+        Dim receiving As Boolean = PauseReceive()
         Try
             Dim response As New MessageResponseDatum
             ' 1 is on and 0 is off, matching the values UpdateOverWriteStatus decodes.
@@ -1288,7 +1291,18 @@ Public Class RecordForm
         Catch ex As Exception
             log.LogException(ex)
         End Try
+        If receiving Then ReceiveTimer.Start()
     End Sub
+
+    ''' <summary>
+    ''' Stops ReceiveTimer while the gun is asked and returns whether it ran. Under Mono a ReadLine
+    ''' that times out drops the bytes it read, so a running ReceiveTimer takes the gun's reply. The
+    ''' caller starts it again, and its next tick restarts RecordTimeoutTimer.
+    ''' </summary>
+    Private Function PauseReceive() As Boolean
+        PauseReceive = ReceiveTimer.Enabled
+        If PauseReceive Then ReceiveTimer.Stop() : RecordTimeoutTimer.Stop()
+    End Function
 
     ''' <summary>
     ''' Obtain and display current gun status for trigger source,
@@ -1297,6 +1311,7 @@ Public Class RecordForm
     ''' <remarks></remarks>
     Private Sub GetGunStatus()
         Me.Cursor = Cursors.WaitCursor
+        Dim receiving As Boolean = PauseReceive()
         Try
             ' A False result skips the remaining queries. The cursor is restored at Cont on every
             ' path, including after an exception.
@@ -1309,6 +1324,7 @@ Public Class RecordForm
         End Try
 
 Cont:   Me.Cursor = Cursors.Default
+        If receiving Then ReceiveTimer.Start()
 
     End Sub
 

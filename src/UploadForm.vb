@@ -116,6 +116,7 @@ Partial Public Class UploadForm
                              MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
                 DialogResult = Windows.Forms.DialogResult.Cancel
+                Return
             End Try
 
             PackResponseTimer.Interval = mainForm.Config.timerPackResponseInterval

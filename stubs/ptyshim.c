@@ -2,11 +2,18 @@
    pseudo-terminal of the gun stand-in (stubs/with-gun.sh). Mono sets DTR/RTS with TIOCMBIS/TIOCMBIC/
    TIOCMSET/TIOCMGET, which a pty refuses with ENOTTY; for those four requests this ioctl reports
    success instead (TIOCMGET gives no lines set). Everything else goes to the real ioctl.
+   It also refuses to open real serial devices (/dev/ttyS*, ttyUSB*, ttyACM*: the names Mono's
+   SerialPort.GetPortNames lists, which the program's gun search scans; /dev/ttyS0 is the console
+   on these machines): open fails with EACCES, as for a port in use.
    Build: gcc -shared -fPIC -o libptyshim.so ptyshim.c -ldl */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
+#include <fcntl.h>
+#include <limits.h>
 #include <stdarg.h>
+#include <stdlib.h>
+#include <string.h>
 #include <sys/ioctl.h>
 
 int ioctl(int fd, unsigned long req, ...)
@@ -25,3 +32,25 @@ int ioctl(int fd, unsigned long req, ...)
     }
     return r;
 }
+
+static int serial_device(const char *path)
+{
+    char buf[PATH_MAX];
+    const char *p = realpath(path, buf) ? buf : path;
+    return !strncmp(p, "/dev/ttyS", 9) || !strncmp(p, "/dev/ttyUSB", 11) || !strncmp(p, "/dev/ttyACM", 11);
+}
+
+#define OPEN(name)                                                              \
+int name(const char *path, int flags, ...)                                      \
+{                                                                               \
+    static int (*real)(const char *, int, ...);                                 \
+    va_list ap;                                                                 \
+    va_start(ap, flags);                                                        \
+    int mode = (flags & (O_CREAT | O_TMPFILE)) ? va_arg(ap, int) : 0;           \
+    va_end(ap);                                                                 \
+    if (serial_device(path)) { errno = EACCES; return -1; }                     \
+    if (!real) real = (int (*)(const char *, int, ...))dlsym(RTLD_NEXT, #name); \
+    return real(path, flags, mode);                                             \
+}
+OPEN(open)
+OPEN(open64)

@@ -8,7 +8,8 @@
 # three times). The port (a link to the pty) is printed as GUN_PORT=..., exported when this script is
 # sourced, and written to $GUN_DIR/portname. Pull the trigger: touch $GUN_DIR/trigger (the gun
 # streams its live trace, then removes the file). GUN_DIR defaults to /tmp/telterex-gun.
-# The program must be set up to use the port (Config.SelectedInputPort, e.g. through Setup).
+# Starting the program sets its port: SelectedInputPort of the user-default setup
+# (${XDG_DATA_HOME:-~/.local/share}/TelteRex/UserDefault.cfg) becomes GUN_PORT, the rest is kept.
 stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 dir=${GUN_DIR:-/tmp/telterex-gun}
 app=1
@@ -18,7 +19,7 @@ case "$1" in
 esac
 mkdir -p "$dir"
 gun=$stubs/GunStandIn/bin/Debug/net48/GunStandIn.exe
-[ -f "$gun" ] || dotnet build "$stubs/GunStandIn" -nologo -v q >"$dir/build.log" 2>&1 || { cat "$dir/build.log"; return 1 2>/dev/null || exit 1; }
+[ "$gun" -nt "$stubs/GunStandIn/GunStandIn.vb" ] && [ "$gun" -nt "$stubs/../src/ModuleMessaging.vb" ] || dotnet build "$stubs/GunStandIn" -nologo -v q >"$dir/build.log" 2>&1 || { cat "$dir/build.log"; return 1 2>/dev/null || exit 1; }
 [ "$dir/libptyshim.so" -nt "$stubs/ptyshim.c" ] || gcc -shared -fPIC -o "$dir/libptyshim.so" "$stubs/ptyshim.c" -ldl || { return 1 2>/dev/null || exit 1; }
 [ -f "$dir/pid" ] && kill "$(cat "$dir/pid")" 2>/dev/null
 rm -f "$dir/port" "$dir/trigger"
@@ -32,6 +33,9 @@ export GUN_PORT=$dir/port
 echo "GUN_PORT=$GUN_PORT"
 [ $app = 1 ] || { return 0 2>/dev/null || exit 0; }
 
+cfg=${XDG_DATA_HOME:-$HOME/.local/share}/TelteRex/UserDefault.cfg
+mkdir -p "${cfg%/*}"; [ -f "$cfg" ] || printf '<?xml version="1.0"?>\n<SetupConfig>\n</SetupConfig>\n' >"$cfg"
+sed -i -e '/<SelectedInputPort/d' -e "s#</SetupConfig>#  <SelectedInputPort>$GUN_PORT</SelectedInputPort>\n&#" "$cfg"
 exe=$stubs/../src/bin/Debug/net48/TelteRex.exe
 [ -f "$exe" ] || dotnet build "$stubs/../src" -nologo -v q || exit 1
 run=; [ -n "$DISPLAY" ] || run="xvfb-run -a"
