@@ -86,8 +86,10 @@ Partial Public Class Main
                 ' Only Yes replaces Config with a new default instance. PreviousConfig is not
                 ' touched.
                 Dim profile As FilterConfigDatum = Config.FilterProfile
+                Dim fromUnits As Integer = Config.DisplayUnitsIndex
                 Config = New SetupConfig
                 Config.FilterProfile = profile
+                Setup.ConvertToDisplayUnits(fromUnits)
                 ' The active setup name now shows the factory default file name in the status
                 ' strip.
                 configActiveFileNameText = configFactoryDefaultFileNameText

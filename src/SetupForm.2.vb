@@ -189,30 +189,11 @@ Partial Public Class SetupForm
         Try
             'Close the Setup Form and return to the Main Form
             If CheckSetupChanged() Then
-                ' SaveConfig runs before the conversion, so Config.DisplayUnitsIndex already holds
-                ' the new units. Each trial's own displayUnitsIndex is the units it is converted
-                ' from.
+                ' SaveConfig converts the trials, statistics and graph when the display units change.
                 Call SaveConfig()
 
-                If displayUnitsChanged = True Then              'Display Units have changed 
-                    'Change the data for all existing trials to match the new Display Units
-                    Dim index As Integer
-                    For index = 0 To Me.Main.TrialData.Length - 1
-                        ' Only slots in use are converted and marked changed. Other slots in
-                        ' TrialData are left as they are.
-                        If Me.Main.TrialData(index).inUse = True Then
-                            Me.Main.TrialMath.TranslateDataUnits(Me.Main.TrialData(index), 5, Me.Main.TrialData(index).displayUnitsIndex, Me.Main.Config.DisplayUnitsIndex)
-                            Me.Main.MarkTrialChanged(index, True)
-                        End If
-                        ' Stats are reset to factory defaults and recomputed so that they follow
-                        ' the new units.
-                        Me.Main.Stats.LoadFactoryDefaultStats()
-                        Me.Main.Stats.UpdateStats()                 'Update the stats to the new units
-                    Next
-                End If
-
-                If graphItemsChanged = True Or displayUnitsChanged = True Then
-                    Me.Main.Graph.ReBuildGraph()                    'Display Units have changed, need to rebuild the graph
+                If graphItemsChanged = True Then
+                    Me.Main.Graph.ReBuildGraph()
                 End If
             End If
 
@@ -232,22 +213,8 @@ Partial Public Class SetupForm
                 Call SaveConfig()
             End If
 
-            ' CheckSetupChanged above has just set displayUnitsChanged.
-            If displayUnitsChanged = True Then              'Display Units have changed 
-                'Change the data for all existing trials to match the new Display Units
-                Dim index As Integer
-                For index = 0 To Me.Main.TrialData.Length - 1
-                    If Me.Main.TrialData(index).inUse = True Then
-                        Me.Main.TrialMath.TranslateDataUnits(Me.Main.TrialData(index), 5, Me.Main.TrialData(index).displayUnitsIndex, Me.Main.Config.DisplayUnitsIndex)
-                        Me.Main.MarkTrialChanged(index, True)
-                    End If
-                    Me.Main.Stats.LoadFactoryDefaultStats()
-                    Me.Main.Stats.UpdateStats()                 'Update the stats to the new units
-                Next
-            End If
-
-            If graphItemsChanged = True Or displayUnitsChanged = True Then
-                Me.Main.Graph.ReBuildGraph()                    'Display Units have changed, need to rebuild the graph
+            If graphItemsChanged = True Then
+                Me.Main.Graph.ReBuildGraph()
             End If
 
             graphItemsChanged = False               'Reset the flag
@@ -261,6 +228,30 @@ Partial Public Class SetupForm
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' Puts the trials in use, the statistics and the graph into Config's display units when
+    ''' they differ from fromUnits, the units before Config changed. Each trial's own
+    ''' displayUnitsIndex is the units it is converted from.
+    ''' </summary>
+    Friend Sub ConvertToDisplayUnits(fromUnits As Integer)
+        If fromUnits = Me.Main.Config.DisplayUnitsIndex Then Return
+        'Change the data for all existing trials to match the new Display Units
+        Dim index As Integer
+        For index = 0 To Me.Main.TrialData.Length - 1
+            ' Only slots in use are converted and marked changed. Other slots in
+            ' TrialData are left as they are.
+            If Me.Main.TrialData(index).inUse = True Then
+                Me.Main.TrialMath.TranslateDataUnits(Me.Main.TrialData(index), 5, Me.Main.TrialData(index).displayUnitsIndex, Me.Main.Config.DisplayUnitsIndex)
+                Me.Main.MarkTrialChanged(index, True)
+            End If
+            ' Stats are reset to factory defaults and recomputed so that they follow
+            ' the new units.
+            Me.Main.Stats.LoadFactoryDefaultStats()
+            Me.Main.Stats.UpdateStats()                 'Update the stats to the new units
+        Next
+        Me.Main.Graph.ReBuildGraph()                    'Display Units have changed, need to rebuild the graph
+    End Sub
 
     ''' <summary>
     ''' Errors from the port search are swallowed without logging.

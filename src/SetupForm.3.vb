@@ -8,13 +8,14 @@ Partial Public Class SetupForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Copies the control values into Main.Config without writing a file; SaveSetupFile calls this
-    ''' before WriteConfig while the dialog is shown. If a timer text box holds non-numeric text,
-    ''' CInt throws, the exception is only logged, and every field after that point keeps its old
-    ''' value.
+    ''' Copies the control values into Main.Config without writing a file, then converts to new
+    ''' display units; SaveSetupFile calls this before WriteConfig while the dialog is shown. If a
+    ''' timer text box holds non-numeric text, CInt throws, the exception is only logged, and every
+    ''' field after that point keeps its old value.
     ''' </summary>
     Friend Sub SaveConfig()
         Try
+            Dim fromUnits As Integer = Main.Config.DisplayUnitsIndex
             With Main
                 .Config.SelectedInputPort = CType(InputPortComboBox.SelectedItem, String)
                 .Config.SerialPortBaudRate = CStr(.SerialPort1.BaudRate)
@@ -78,6 +79,7 @@ Partial Public Class SetupForm
                     .PopulateStatusStrip(Nothing)
                 End If
             End With
+            ConvertToDisplayUnits(fromUnits)
         Catch Excep As Exception
             log.LogException(Excep)
         End Try
@@ -323,6 +325,7 @@ Partial Public Class SetupForm
             ' the function returns False.
             reader = New IO.FileStream(xmlPath, IO.FileMode.Open)
             Dim profile As FilterConfigDatum = Main.Config.FilterProfile
+            Dim fromUnits As Integer = Main.Config.DisplayUnitsIndex
             Try
                 ' Create an XmlSerializer for the SetupConfig type.
                 serializer = New XmlSerializer(GetType(SetupConfig))
@@ -350,6 +353,7 @@ Partial Public Class SetupForm
                 reader.Close()
                 Main.Config.FilterProfile = profile
             End Try
+            ConvertToDisplayUnits(fromUnits)
             Return True
         Catch Excep As Exception
             log.LogException(Excep)
@@ -487,9 +491,11 @@ Partial Public Class SetupForm
             If MessageBox.Show("This will overwrite current settings.  Continue?", "Load Factory Defaults", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 ' No file is read; factory defaults are whatever a new SetupConfig holds.
                 Dim profile As FilterConfigDatum = Main.Config.FilterProfile
+                Dim fromUnits As Integer = Main.Config.DisplayUnitsIndex
                 Main.Config = New SetupConfig
                 Main.Config.FilterProfile = profile
                 configActiveFileNameText = configFactoryDefaultFileNameText
+                ConvertToDisplayUnits(fromUnits)
                 PopulateSetupForm()
             End If
         Catch Excep As Exception
