@@ -41,9 +41,10 @@ Public Class TrialCommentDialog
             ' Blank lines are left out: the .rad reader skips them, so they would upset its line count.
             Dim comment As String = String.Join(vbCrLf, CommentTextBox.Lines.Where(Function(l) l.Trim() <> ""))
             ' A Nothing comment compares equal to "", so opening and closing an empty comment
-            ' changes nothing.
+            ' changes nothing. An emptied comment is stored as Nothing, which the writers save as
+            ' no comment lines.
             If comment <> main.TrialData(tidx).trialComment Then
-                main.TrialData(tidx).trialComment = comment
+                main.TrialData(tidx).trialComment = If(comment = "", Nothing, comment)
                 If markChanged Then main.MarkTrialChanged(tidx, True)
             End If
         Catch ex As Exception

@@ -469,20 +469,6 @@ Partial Public Class UploadForm
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Handles a click on the "Selected Trials" parent item itself, which deletes the checked
-    ''' trials.
-    ''' </summary>
-    Private Sub DeleteContextMenuItem_Click(sender As Object, e As EventArgs) Handles SelectedTrialsMenuItem.Click
-        SetControlsOff()
-        Try
-            DeleteTrials()
-        Catch ex As Exception
-            log.LogException(ex)
-        End Try
-        SetControlsOn()
-    End Sub
-
     Private Sub RefreshContextMenuItem_Click(sender As Object, e As EventArgs) Handles RefreshContextMenuItem.Click
         SetControlsOff()
         Try
