@@ -349,9 +349,11 @@ Namespace Gigasoft.ProEssentials
             Friend Sub New(owner As Pesgo)
                 g = owner
             End Sub
-            ''' <summary>The chart drawn on a new w x h bitmap.</summary>
+            ''' <summary>The chart drawn on a new w x h bitmap at the export DPI (PeUserInterface.Dialog.ExportImageDpi).</summary>
             Public Function BitmapToImage(width As Integer, height As Integer) As Bitmap
-                Return g.Snapshot(width, height)
+                Dim b = g.Snapshot(width, height), dpi = g.PeUserInterface.Dialog.ExportImageDpi
+                b.SetResolution(dpi, dpi)
+                Return b
             End Function
         End Class
     End Class

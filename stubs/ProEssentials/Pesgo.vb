@@ -720,8 +720,10 @@ Namespace Gigasoft.ProEssentials
             popup.Items.Add(head)
         End Sub
 
+        ''' <summary>Raises PeCustomMenu, then redraws the whole chart with what the program set.</summary>
         Private Sub RaiseMenu(i As Integer, j As Integer)
             RaiseEvent PeCustomMenu(Me, New CustomMenuEventArgs(i, j))
+            Invalidate()
         End Sub
 
 #End Region
