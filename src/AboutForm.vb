@@ -21,7 +21,7 @@ Public Class AboutForm
         Try
             Text = "About " & My.Application.Info.AssemblyName
             TitleLabel.Text = My.Application.Info.AssemblyName
-            ' The version Main stored at start-up, all four parts (e.g. 2.0.0.0).
+            ' The version Main stored at start-up, all four parts (e.g. 5.1.1.0).
             VersionLabel.Text = "Version " & main.GetVersion().ToString
             CopyrightLabel.Text = My.Application.Info.Copyright
         Catch ex As Exception

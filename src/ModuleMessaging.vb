@@ -1,8 +1,7 @@
 Option Strict On
 
 ''' <summary>
-''' Framing values, command ids and names of the radar gun protocol used by MessageHandler. The gun
-''' stand-in (stubs/GunStandIn) compiles this same file, so both ends share the values.
+''' Framing values, command ids and names of the radar gun protocol used by MessageHandler.
 ''' </summary>
 Module ModuleMessaging
 

@@ -12,7 +12,6 @@ Namespace Gigasoft.ProEssentials.Enums
 
     ''' <summary>3 puts a square cursor on a data point that the mouse moves.</summary>
     Public Enum CursorMode
-        NoCursor = 0
         DataSquare = 3
     End Enum
 
@@ -21,17 +20,13 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum CustomMenu
-        Show = 0
         Grayed = 1
         Hide = 2
     End Enum
 
     ''' <summary>Where a custom item sits in the popup: the built-in items lie between 1 and 2.</summary>
     Public Enum CustomMenuLocation
-        Top = 0
-        AboveSeparator = 1
         BelowSeparator = 2
-        Bottom = 3
     End Enum
 
     Public Enum CustomMenuState
@@ -40,10 +35,7 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum DataPrecision
-        NoDecimals = 0
-        OneDecimal = 1
         TwoDecimals = 2
-        ThreeDecimals = 3
     End Enum
 
     Public Enum DefOrientation
@@ -70,13 +62,10 @@ Namespace Gigasoft.ProEssentials.Enums
         Thick = 1
         Dot = 2
         Dash = 3
-        OnePixel = 4
     End Enum
 
     Public Enum HotSpotSize
-        Small = 0
         Medium = 1
-        Large = 2
     End Enum
 
     ''' <summary>What GetHotSpot found; 23 + n is a row of annotation table n.</summary>
@@ -89,21 +78,11 @@ Namespace Gigasoft.ProEssentials.Enums
         MultiBottomTitle = 14
         YAxisLabel = 15
         XAxisLabel = 16
-        TableAnnotation0 = 23
-        TableAnnotation1 = 24
     End Enum
 
     ''' <summary>Table symbols: 1 to 12 are the point types plus one; higher values draw a line.</summary>
     Public Enum LegendAnnotationType
         NoSymbol = 0
-        Cross = 2
-        Dot = 3
-        DotSolid = 4
-        SquareSolid = 6
-        DiamondSolid = 8
-        UpTriangleSolid = 10
-        DownTriangleSolid = 12
-        MediumThinSolid = 87
     End Enum
 
     Public Enum LegendLocation
@@ -114,24 +93,18 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum LegendStyle
-        TwoLine = 0
         OneLine = 1
     End Enum
 
     Public Enum LineType
         ThinSolid = 0
         MediumSolid = 5
-        ThickSolid = 6
-        MediumThinSolid = 9
-        MediumThickSolid = 10
     End Enum
 
     ''' <summary>Which ends of an axis take the manual value instead of the data range.</summary>
     Public Enum ManualScaleControl
         None = 0
         Min = 1
-        Max = 2
-        MinMax = 3
     End Enum
 
     Public Enum MenuControl
@@ -141,30 +114,18 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum MinimumPointSize
-        Small = 0
         MediumSmall = 1
     End Enum
 
     Public Enum PointSize
-        Small = 0
         Medium = 1
         Large = 2
-        Micro = 3
     End Enum
 
     Public Enum PointType
-        Plus = 0
         Cross = 1
         Dot = 2
         DotSolid = 3
-        Square = 4
-        SquareSolid = 5
-        Diamond = 6
-        DiamondSolid = 7
-        UpTriangle = 8
-        UpTriangleSolid = 9
-        DownTriangle = 10
-        DownTriangleSolid = 11
     End Enum
 
     Public Enum QuickStyle
@@ -172,16 +133,12 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum RenderEngine
-        Gdi = 0
-        Hybrid = 1
         GdiPlus = 2
     End Enum
 
     ''' <summary>0 draws lines, 2 points only, 17 points and lines.</summary>
     Public Enum SGraphPlottingMethods
         Line = 0
-        Point = 2
-        PointsPlusLine = 17
     End Enum
 
     ''' <summary>16 places the table by its X/Y pixel position.</summary>
@@ -190,7 +147,6 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum ShowTickMarks
-        TicksInside = 0
         TicksOutside = 1
         TicksHide = 2
     End Enum
@@ -199,12 +155,10 @@ Namespace Gigasoft.ProEssentials.Enums
         DropShadow = 0
         SingleLine = 1
         NoBorder = 2
-        Inset = 3
     End Enum
 
     Public Enum TAMoveable
         NotMoveable = 0
-        Moveable = 1
     End Enum
 
     Public Enum TextShadows
@@ -213,7 +167,6 @@ Namespace Gigasoft.ProEssentials.Enums
 
     Public Enum ViewingStyle
         Color = 0
-        Mono = 1
         MonoWithSymbols = 2
     End Enum
 
@@ -224,7 +177,6 @@ Namespace Gigasoft.ProEssentials.Enums
     End Enum
 
     Public Enum ZoomStyle
-        FramedRect = 0
         Ro2Not = 1
     End Enum
 
