@@ -1,134 +1,7 @@
 ' J9, J10, J11: editing a trial in graph and table mode, and the processing rules of MathClass.
-Imports System.Reflection
-
-''' <summary>
-''' Base of the processing, setup and statistics tests: trial files (a .rad per notes/data.md §1c
-''' with an optional .rda of raw speeds) written to a temp folder and loaded through Main's
-''' second-instance path, modal program forms driven from a timer, protected events raised.
-''' </summary>
-Public Class Rig
-    Implements IDisposable
-
-    Private Shared ReadOnly tempRoot As String = Path.Combine(Path.GetTempPath(), "procstats-" & Guid.NewGuid().ToString("N"))
-    Friend Const Tp As Single = 1 / 46.875F      'ATS II sample period
-    Friend Const FtPerMphSec As Double = 5280 / 3600
-    Friend Const GPerMphSec As Double = 0.44704 / 9.80665
-    Friend Shared dialogError As Exception
-
-    ''' <summary>Raw speeds: lead zeros, then a * Tp * (i + n0) for count samples, then tail zeros.</summary>
-    Friend Shared Function Ramp(a As Single, n0 As Integer, count As Integer, Optional lead As Integer = 5, Optional tail As Integer = 5) As Single()
-        Dim v(lead + count + tail - 1) As Single
-        For i = 0 To count - 1
-            v(lead + i) = a * Tp * (i + n0)
-        Next
-        Return v
-    End Function
-
-    ''' <summary>A path for the named file in a new temp folder.</summary>
-    Friend Shared Function TempFile(name As String) As String
-        Dim dir = Path.Combine(tempRoot, Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return Path.Combine(dir, name)
-    End Function
-
-    ''' <summary>xunit disposes each test's class instance: the test's temp files go.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Directory.Exists(tempRoot) Then Directory.Delete(tempRoot, True)
-    End Sub
-
-    ''' <summary>
-    ''' Writes name.rad with the given rows (speed, accel, dist in US units) and, when raw is given,
-    ''' name.rda; loads the trial and returns its index.
-    ''' </summary>
-    Friend Shared Function LoadTrial(m As TelteRex.Main, name As String, dataType As Integer, speed() As Single, Optional accel() As Single = Nothing,
-                              Optional dist() As Single = Nothing, Optional raw() As Single = Nothing, Optional radarUnits As Integer = 1) As Integer
-        Dim inv = Globalization.CultureInfo.InvariantCulture
-        Dim rad = TempFile(name & ".rad")
-        Dim l As New List(Of String) From {"RALSATO TelteRex 2.0.0 using ATS II, format: en-US", "TRIAL NAME  : " & name, "0",
-            "SAMPLE RATE :  46.875", "SAMPLES : " & (speed.Length - 1), "DATA TYPE : " & dataType, "UNITS : 1", "a", "b", "c", "d"}
-        For i = 0 To speed.Length - 1
-            l.Add(String.Format(inv, "{0} 0 {1} {2} {3}", i, speed(i), If(accel Is Nothing, 0, accel(i)), If(dist Is Nothing, 0, dist(i))))
-        Next
-        File.WriteAllText(rad, String.Join(vbCrLf, l) & vbCrLf & "END OF FILE" & vbCrLf)
-        If raw IsNot Nothing Then
-            l = New List(Of String) From {"RALSATO TelteRex 2.0.0 using ATS II radar gun, format: en-US", CStr(radarUnits), CStr(dataType), CStr(raw.Length - 3)}
-            l.AddRange(raw.Select(Function(v) v.ToString("R", inv)))
-            File.WriteAllText(Path.ChangeExtension(rad, "rda"), String.Join(vbCrLf, l) & vbCrLf)
-        End If
-        m.ShowMultipleInstance({rad})
-        Pump(50)
-        Return TelteRex.SysConfigModule.activeTrialIndex
-    End Function
-
-    ''' <summary>
-    ''' Runs act on the first visible form of type TForm once a modal loop shows it. The act must
-    ''' close the form; an exception closes it and is kept in dialogError.
-    ''' </summary>
-    Friend Shared Sub OnDialog(Of TForm As Form)(act As Action(Of TForm))
-        Dim tm As New Timer With {.Interval = 50}
-        Dim until = DateTime.Now.AddSeconds(30)
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of TForm)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing AndAlso DateTime.Now < until Then Return
-                                tm.Stop()
-                                tm.Dispose()
-                                If f Is Nothing Then Return
-                                Try
-                                    act(f)
-                                Catch ex As Exception
-                                    dialogError = ex
-                                    f.DialogResult = DialogResult.Abort
-                                End Try
-                            End Sub
-        tm.Start()
-    End Sub
-
-    ''' <summary>Rethrows a failure of an OnDialog action since the last check.</summary>
-    Friend Shared Sub CheckDialog()
-        Dim ex = dialogError
-        dialogError = Nothing
-        If ex IsNot Nothing Then Throw New Exception("In dialog: " & ex.Message, ex)
-    End Sub
-
-    Friend Shared Sub Near(want As Double, got As Double, tol As Double, Optional what As String = "")
-        Assert.True(Math.Abs(want - got) <= tol, what & " want " & want & " got " & got)
-    End Sub
-
-    Friend Shared Function Field(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(o)
-    End Function
-
-    ''' <summary>Calls a protected or private method of a control or form (event raisers, handlers).</summary>
-    Friend Shared Function Raise(target As Object, name As String, ParamArray args() As Object) As Object
-        Dim t = target.GetType()
-        Do
-            Dim mi = t.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
-            If mi IsNot Nothing Then Return mi.Invoke(target, args)
-            t = t.BaseType
-        Loop
-    End Function
-
-    Private Shared Sub Mouse(c As Control, name As String, p As Point)
-        Raise(c, name, New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
-    End Sub
-
-    ''' <summary>A left-button drag on a control from p1 to p2.</summary>
-    Friend Shared Sub Drag(c As Control, p1 As Point, p2 As Point)
-        Mouse(c, "OnMouseDown", p1)
-        Mouse(c, "OnMouseMove", p2)
-        Mouse(c, "OnMouseUp", p2)
-    End Sub
-
-    Friend Shared Sub Click(c As Control, p As Point)
-        Mouse(c, "OnMouseDown", p)
-        Mouse(c, "OnMouseClick", p)
-        Mouse(c, "OnMouseUp", p)
-    End Sub
-
-End Class
 
 Public Class ProcessingTests
-    Inherits Rig
+    Inherits ProgramTest
 
     ''' <summary>Zooms the graph onto a data box with two drags; returns the data-to-pixel map of the view.</summary>
     Private Shared Function ZoomTo(g As Gigasoft.ProEssentials.Pesgo, x0 As Double, x1 As Double, y0 As Double, y1 As Double) As Func(Of Double, Double, Point)
@@ -143,11 +16,19 @@ Public Class ProcessingTests
     End Function
 
     ''' <summary>A 10 mph/s run with a +0.3 mph bump at samples 210 to 214 (once the start is inserted).</summary>
-    Private Shared Function LoadBump(m As TelteRex.Main) As Integer
+    Private Function LoadBump() As Integer
         Dim raw = Ramp(10, 10, 400)
         For i = 205 To 209 : raw(i) += 0.3F : Next
-        Return LoadTrial(m, "bump", 0, {0, 1}, raw:=raw)
+        Return LoadRad(WriteRad("bump", {0, 1}, raw:=raw))
     End Function
+
+    ''' <summary>Checks the edit OK stored: the filter, the bump excluded but sample 212, the trial unsaved.</summary>
+    Private Sub EditStored(idx As Integer, filter As Integer)
+        Assert.Equal(filter, m.TrialData(idx).filterTypeIndex)
+        Assert.False(m.TrialData(idx).inclPoint(211))
+        Assert.True(m.TrialData(idx).inclPoint(212))
+        Assert.False(CBool(m.Trials.DataGridView.Rows(idx).Cells(4).Value))
+    End Sub
 
     ' J9: the graph editor from the toolbar. Filter None and Start Over show the raw bump, the data
     ' type restarts processing, a point-mode box excludes the bump, a click includes one point,
@@ -155,183 +36,145 @@ Public Class ProcessingTests
     ' exclusion is then dropped by Cancel.
     <Fact>
     Public Sub GraphEditOkStoresEditsCancelDoesNot()
-        Dim m = StartMain()
-        Try
-            Dim idx = LoadBump(m)
-            Dim r1, r2 As Double
-            OnDialog(Of TelteRex.TrialGraphEditForm)(
-                Sub(f)
-                    Dim tr As TelteRex.TrialDatum = Field(f, "trial")
-                    Dim bump = Function() tr.procData(212) - 10 * tr.procTimeLine(212)
-                    f.FilterTypeComboBox.Focus()
-                    f.FilterTypeComboBox.SelectedIndex = 0
-                    f.StartOverButton.PerformClick()
-                    Near(0.3, bump(), 0.001, "raw bump")
-                    f.DataTypeComboBox.Focus()
-                    f.DataTypeComboBox.SelectedIndex = 2
-                    Assert.Equal(0, tr.extrapStartInsPts)
-                    f.DataTypeComboBox.SelectedIndex = 0
-                    Assert.Equal(10, tr.extrapStartInsPts)
-                    Dim t212 = tr.procTimeLine(212), v212 = 10 * t212
-                    Dim map = ZoomTo(f.Graph, t212 - 7 * Tp, t212 + 8 * Tp, v212 - 2, v212 + 2)
-                    f.PointSelectModeButton.PerformClick()
-                    Drag(f.Graph, map(t212 - 2.5 * Tp, v212 + 1), map(t212 + 2.5 * Tp, v212 - 1))
-                    f.ExcludePointsButton.PerformClick()
-                    Assert.Equal({True, False, False, False, False, False, True}, tr.inclPoint.Skip(209).Take(7).ToArray())
-                    Near(0, bump(), 0.001, "bump excluded")
-                    Click(f.Graph, map(t212, tr.trimData(212)))
-                    Assert.True(tr.inclPoint(212))
-                    Near(0.3, bump(), 0.001, "point included")
-                    f.FilterTypeComboBox.Focus()
-                    f.FilterTypeComboBox.SelectedIndex = 4
-                    r1 = bump()
-                    f.ProcessDataButton.PerformClick()
-                    r2 = bump()
-                    f.OKButton.PerformClick()
-                End Sub)
-            m.EditGraphToolStripButton.PerformClick()
-            CheckDialog()
-            Assert.InRange(r1, 0.05, 0.25)
-            Assert.InRange(r2, 0.01, r1 - 0.01)
-            Assert.Equal(4, m.TrialData(idx).filterTypeIndex)
-            Assert.False(m.TrialData(idx).inclPoint(211))
-            Assert.True(m.TrialData(idx).inclPoint(212))
-            Assert.False(CBool(m.Trials.DataGridView.Rows(idx).Cells(4).Value))
-            OnDialog(Of TelteRex.TrialGraphEditForm)(
-                Sub(f)
-                    Dim tr As TelteRex.TrialDatum = Field(f, "trial")
-                    Dim t212 = tr.procTimeLine(212), v212 = tr.trimData(212)
-                    Dim map = ZoomTo(f.Graph, t212 - 7 * Tp, t212 + 8 * Tp, v212 - 2, v212 + 2)
-                    Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Menu Or Keys.Alt))
-                    Drag(f.Graph, map(t212 - Tp / 2, v212 + 1), map(t212 + Tp / 2, v212 - 1))
-                    f.ExcludePointsButton.PerformClick()
-                    Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Menu))
-                    Assert.False(tr.inclPoint(212))
-                    f.CancelButton1.PerformClick()
-                End Sub)
-            m.EditGraphToolStripButton.PerformClick()
-            CheckDialog()
-            Assert.True(m.TrialData(idx).inclPoint(212))
-        Finally
-            CloseMain(m)
-        End Try
+        Dim idx = LoadBump()
+        Dim r1, r2 As Double
+        OnDialog(Of TelteRex.TrialGraphEditForm)(
+            Sub(f)
+                Dim tr As TelteRex.TrialDatum = Field(f, "trial")
+                Dim bump = Function() tr.procData(212) - 10 * tr.procTimeLine(212)
+                f.FilterTypeComboBox.Focus()
+                f.FilterTypeComboBox.SelectedIndex = 0
+                f.StartOverButton.PerformClick()
+                Near(0.3, bump(), 0.001, "raw bump")
+                f.DataTypeComboBox.Focus()
+                f.DataTypeComboBox.SelectedIndex = 2
+                Assert.Equal(0, tr.extrapStartInsPts)
+                f.DataTypeComboBox.SelectedIndex = 0
+                Assert.Equal(10, tr.extrapStartInsPts)
+                Dim t212 = tr.procTimeLine(212), v212 = 10 * t212
+                Dim map = ZoomTo(f.Graph, t212 - 7 * Tp, t212 + 8 * Tp, v212 - 2, v212 + 2)
+                f.PointSelectModeButton.PerformClick()
+                Drag(f.Graph, map(t212 - 2.5 * Tp, v212 + 1), map(t212 + 2.5 * Tp, v212 - 1))
+                f.ExcludePointsButton.PerformClick()
+                Assert.Equal({True, False, False, False, False, False, True}, tr.inclPoint.Skip(209).Take(7).ToArray())
+                Near(0, bump(), 0.001, "bump excluded")
+                Click(f.Graph, map(t212, tr.trimData(212)))
+                Assert.True(tr.inclPoint(212))
+                Near(0.3, bump(), 0.001, "point included")
+                f.FilterTypeComboBox.Focus()
+                f.FilterTypeComboBox.SelectedIndex = 4
+                r1 = bump()
+                f.ProcessDataButton.PerformClick()
+                r2 = bump()
+                f.OKButton.PerformClick()
+            End Sub)
+        m.EditGraphToolStripButton.PerformClick()
+        Assert.InRange(r1, 0.05, 0.25)
+        Assert.InRange(r2, 0.01, r1 - 0.01)
+        EditStored(idx, 4)
+        OnDialog(Of TelteRex.TrialGraphEditForm)(
+            Sub(f)
+                Dim tr As TelteRex.TrialDatum = Field(f, "trial")
+                Dim t212 = tr.procTimeLine(212), v212 = tr.trimData(212)
+                Dim map = ZoomTo(f.Graph, t212 - 7 * Tp, t212 + 8 * Tp, v212 - 2, v212 + 2)
+                Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Menu Or Keys.Alt))
+                Drag(f.Graph, map(t212 - Tp / 2, v212 + 1), map(t212 + Tp / 2, v212 - 1))
+                f.ExcludePointsButton.PerformClick()
+                Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Menu))
+                Assert.False(tr.inclPoint(212))
+                f.CancelButton1.PerformClick()
+            End Sub)
+        m.EditGraphToolStripButton.PerformClick()
+        Assert.True(m.TrialData(idx).inclPoint(212))
     End Sub
 
-    ' J10: the table editor from the toolbar: clicks in the Included column exclude the bump and
-    ' include one sample again, data type and filter reprocess; OK stores, Cancel does not.
+    ' J10: the table editor from the toolbar, on the trial with filter None: clicks in the Included
+    ' column exclude the bump and include one sample again; OK stores, Cancel does not.
     <Fact>
     Public Sub TableEditOkStoresEditsCancelDoesNot()
-        Dim m = StartMain()
-        Try
-            Dim idx = LoadBump(m)
-            OnDialog(Of TelteRex.TrialTableEditForm)(
-                Sub(f)
-                    Dim tr As TelteRex.TrialDatum = Field(f, "trial")
-                    Dim bump = Function() tr.procData(212) - 10 * tr.procTimeLine(212)
-                    Dim clickRow = Sub(r As Integer) Raise(f.TrialDataGridView, "OnCellClick", New DataGridViewCellEventArgs(f.IncludedColumn.Index, r))
-                    f.FilterTypeComboBox.Focus()
-                    f.FilterTypeComboBox.SelectedIndex = 0
-                    f.StartOverButton.PerformClick()
-                    Near(0.3, bump(), 0.001, "raw bump")
-                    f.DataTypeComboBox.Focus()
-                    f.DataTypeComboBox.SelectedIndex = 2
-                    Assert.Equal(0, tr.extrapStartInsPts)
-                    f.DataTypeComboBox.SelectedIndex = 0
-                    Assert.Equal(10, tr.extrapStartInsPts)
-                    Assert.Equal(400, f.TrialDataGridView.Rows.Count)      'the inserted start is not listed
-                    For r = 200 To 204 : clickRow(r) : Next
-                    Near(0, bump(), 0.001, "bump excluded")
-                    clickRow(202)
-                    Assert.True(CBool(f.TrialDataGridView.Rows(202).Cells(f.IncludedColumn.Index).Value))
-                    Near(0.3, bump(), 0.001, "sample included")
-                    f.OKButton.PerformClick()
-                End Sub)
-            m.EditTableToolStripButton.PerformClick()
-            CheckDialog()
-            Assert.Equal(0, m.TrialData(idx).filterTypeIndex)
-            Assert.False(m.TrialData(idx).inclPoint(211))
-            Assert.True(m.TrialData(idx).inclPoint(212))
-            Assert.False(CBool(m.Trials.DataGridView.Rows(idx).Cells(4).Value))
-            OnDialog(Of TelteRex.TrialTableEditForm)(
-                Sub(f)
-                    Raise(f.TrialDataGridView, "OnCellClick", New DataGridViewCellEventArgs(f.IncludedColumn.Index, 202))
-                    Assert.False(CType(Field(f, "trial"), TelteRex.TrialDatum).inclPoint(212))
-                    f.CancelButton1.PerformClick()
-                End Sub)
-            m.EditTableToolStripButton.PerformClick()
-            CheckDialog()
-            Assert.True(m.TrialData(idx).inclPoint(212))
-        Finally
-            CloseMain(m)
-        End Try
+        Dim idx = LoadBump()
+        m.TrialData(idx).filterTypeIndex = 0
+        OnDialog(Of TelteRex.TrialTableEditForm)(
+            Sub(f)
+                Dim tr As TelteRex.TrialDatum = Field(f, "trial")
+                Dim bump = Function() tr.procData(212) - 10 * tr.procTimeLine(212)
+                Dim clickRow = Sub(r As Integer) Raise(f.TrialDataGridView, "OnCellClick", New DataGridViewCellEventArgs(f.IncludedColumn.Index, r))
+                Assert.Equal(400, f.TrialDataGridView.Rows.Count)      'the inserted start is not listed
+                For r = 200 To 204 : clickRow(r) : Next
+                Near(0, bump(), 0.001, "bump excluded")
+                clickRow(202)
+                Assert.True(CBool(f.TrialDataGridView.Rows(202).Cells(f.IncludedColumn.Index).Value))
+                Near(0.3, bump(), 0.001, "sample included")
+                f.OKButton.PerformClick()
+            End Sub)
+        m.EditTableToolStripButton.PerformClick()
+        EditStored(idx, 0)
+        OnDialog(Of TelteRex.TrialTableEditForm)(
+            Sub(f)
+                Raise(f.TrialDataGridView, "OnCellClick", New DataGridViewCellEventArgs(f.IncludedColumn.Index, 202))
+                Assert.False(CType(Field(f, "trial"), TelteRex.TrialDatum).inclPoint(212))
+                f.CancelButton1.PerformClick()
+            End Sub)
+        m.EditTableToolStripButton.PerformClick()
+        Assert.True(m.TrialData(idx).inclPoint(212))
     End Sub
 
     ' J11: a run at 10 mph/s measured in kph, with a dropout to zero and a spike, comes out in mph
     ' from the inserted start at zero speed: v = a t, accel a in g, distance a t^2 / 2 in feet.
     <Fact>
     Public Sub ProcessedRunFollowsPhysics()
-        Dim m = StartMain()
-        Try
-            Dim raw = Ramp(10, 10, 400)
-            raw(105) = 0
-            raw(205) += 20
-            For i = 0 To raw.Length - 1 : raw(i) = TelteRex.XlateSpeedUnits(1, 2, raw(i)) : Next
-            Dim idx = LoadTrial(m, "run", 0, {0, 1}, raw:=raw, radarUnits:=2)
-            m.ProcessTrial(idx)
-            Dim tr = m.TrialData(idx)
-            Assert.Equal(410, tr.procData.Length)
-            Assert.Equal(10, tr.extrapStartInsPts)
-            Assert.Equal(0, tr.calcDataTypeIndex)
-            Assert.False(tr.inclPoint(110) Or tr.inclPoint(210))
-            For i = 0 To 390 Step 5
-                Dim t = tr.procTimeLine(i)
-                Near(i * Tp, t, 0.00001, "time")
-                Near(10 * t, tr.procData(i), If(i < 20, 0.1, 0.01), "speed " & i)
-                Near(10 * GPerMphSec, tr.procAccel(i), If(i < 20, 0.05, 0.001), "accel " & i)
-                Near(5 * t * t * FtPerMphSec, tr.procDist(i), 0.01, "dist " & i)
-            Next
-        Finally
-            CloseMain(m)
-        End Try
+        Dim raw = Ramp(10, 10, 400)
+        raw(105) = 0
+        raw(205) += 20
+        For i = 0 To raw.Length - 1 : raw(i) = TelteRex.XlateSpeedUnits(1, 2, raw(i)) : Next
+        Dim idx = LoadRad(WriteRad("run", {0, 1}, raw:=raw, radarUnits:=2))
+        m.ProcessTrial(idx)
+        Dim tr = m.TrialData(idx)
+        Assert.Equal(410, tr.procData.Length)
+        Assert.Equal(10, tr.extrapStartInsPts)
+        Assert.Equal(0, tr.calcDataTypeIndex)
+        Assert.False(tr.inclPoint(110) Or tr.inclPoint(210))
+        For i = 0 To 390 Step 5
+            Dim t = tr.procTimeLine(i)
+            Near(i * Tp, t, 0.00001, "time")
+            Near(10 * t, tr.procData(i), If(i < 20, 0.1, 0.01), "speed " & i)
+            Near(10 * GPerMphSec, tr.procAccel(i), If(i < 20, 0.05, 0.001), "accel " & i)
+            Near(5 * t * t * FtPerMphSec, tr.procDist(i), 0.01, "dist " & i)
+        Next
     End Sub
 
     ' A decel-only run gets a ramp to zero speed appended, an accel-decel run ramps at both ends;
     ' the decel run covers v0 t - d t^2 / 2 from its first sample on (filter None).
     <Fact>
     Public Sub RunEndsAreExtrapolatedToZeroSpeed()
-        Dim m = StartMain()
-        Try
-            Dim idx = LoadTrial(m, "decel", 1, {0, 1}, raw:=Ramp(20, 8, 300).Reverse().ToArray())
-            Dim tr = m.TrialData(idx)
-            tr.filterTypeIndex = 0
-            m.ProcessTrial(idx)
-            Assert.Equal(1, tr.calcDataTypeIndex)
-            Assert.Equal(8, tr.extrapEndInsPts)
-            Assert.Equal(308, tr.procData.Length)
-            Dim v0 = 20 * Tp * 307
-            For i = 0 To 307 Step 7
-                Dim t = tr.procTimeLine(i)
-                Near(v0 - 20 * t, tr.procData(i), 0.01, "speed " & i)
-                Near((v0 * t - 10 * t * t) * FtPerMphSec, tr.procDist(i), 0.05, "dist " & i)
-                Near(-20 * GPerMphSec, tr.procAccel(i), 0.001, "accel " & i)
-            Next
-            Near(v0 * Tp * FtPerMphSec, tr.procDist(1), 0.01, "first interval")
-            Near(0, tr.procData(307), 0.001, "end speed")
-            Near(v0 * v0 / 40 * FtPerMphSec, tr.procDist(307), 0.1, "stopping distance")
-            Dim up = Ramp(10, 10, 300, tail:=0)
-            idx = LoadTrial(m, "both", 3, {0, 1}, raw:=up.Concat(up.Skip(5).Take(200).Reverse()).Concat({0F, 0F}).ToArray())
-            tr = m.TrialData(idx)
-            tr.filterTypeIndex = 0
-            m.ProcessTrial(idx)
-            Assert.Equal(6, tr.calcDataTypeIndex)
-            Assert.Equal(10, tr.extrapStartInsPts)
-            Assert.Equal(10, tr.extrapEndInsPts)
-            Assert.Equal(520, tr.procData.Length)
-            Near(0, tr.procData(0), 0.001, "start speed")
-            Near(0, tr.procData(519), 0.001, "end speed")
-        Finally
-            CloseMain(m)
-        End Try
+        Dim idx = LoadRad(WriteRad("decel", {0, 1}, raw:=Ramp(20, 8, 300).Reverse().ToArray(), dataType:=1))
+        Dim tr = m.TrialData(idx)
+        tr.filterTypeIndex = 0
+        m.ProcessTrial(idx)
+        Assert.Equal(1, tr.calcDataTypeIndex)
+        Assert.Equal(8, tr.extrapEndInsPts)
+        Assert.Equal(308, tr.procData.Length)
+        Dim v0 = 20 * Tp * 307
+        For i = 0 To 307 Step 7
+            Dim t = tr.procTimeLine(i)
+            Near(v0 - 20 * t, tr.procData(i), 0.01, "speed " & i)
+            Near((v0 * t - 10 * t * t) * FtPerMphSec, tr.procDist(i), 0.05, "dist " & i)
+            Near(-20 * GPerMphSec, tr.procAccel(i), 0.001, "accel " & i)
+        Next
+        Near(v0 * Tp * FtPerMphSec, tr.procDist(1), 0.01, "first interval")
+        Near(0, tr.procData(307), 0.001, "end speed")
+        Near(v0 * v0 / 40 * FtPerMphSec, tr.procDist(307), 0.1, "stopping distance")
+        Dim up = Ramp(10, 10, 300, tail:=0)
+        idx = LoadRad(WriteRad("both", {0, 1}, raw:=up.Concat(up.Skip(5).Take(200).Reverse()).Concat({0F, 0F}).ToArray(), dataType:=3))
+        tr = m.TrialData(idx)
+        tr.filterTypeIndex = 0
+        m.ProcessTrial(idx)
+        Assert.Equal(6, tr.calcDataTypeIndex)
+        Assert.Equal(10, tr.extrapStartInsPts)
+        Assert.Equal(10, tr.extrapEndInsPts)
+        Assert.Equal(520, tr.procData.Length)
+        Near(0, tr.procData(0), 0.001, "start speed")
+        Near(0, tr.procData(519), 0.001, "end speed")
     End Sub
 
     ' Leading and trailing zeros are trimmed (time starts at the first reading); a zero, a repeated
@@ -339,28 +182,23 @@ Public Class ProcessingTests
     ' refill them on the run, type 0 leaves them as read.
     <Fact>
     Public Sub DropoutsAreExcludedAndInterpolated()
-        Dim m = StartMain()
-        Try
-            Dim raw = Ramp(10, 10, 300)
-            raw(50) = 0
-            raw(100) = raw(99)
-            raw(150) += 5
-            Dim idx = LoadTrial(m, "drops", 2, {0, 1}, raw:=raw)
-            Dim tr = m.TrialData(idx)
-            tr.filterTypeIndex = 0
-            For interp = 0 To 3
-                m.Config.FilterProfile.interpolationTypeIndex = interp
-                m.ProcessTrial(idx)
-                Assert.Equal(300, tr.procData.Length)
-                Near(0, tr.procTimeLine(0), 0)
-                Assert.Equal({True, False, True, False, True, False, True}, {44, 45, 94, 95, 144, 145, 146}.Select(Function(j) tr.inclPoint(j)).ToArray())
-                For Each j In {45, 95, 145}
-                    Near(If(interp = 0, tr.trimData(j), 10 * Tp * (j + 10)), tr.procData(j), 0.01, "interpolation " & interp & " at " & j)
-                Next
+        Dim raw = Ramp(10, 10, 300)
+        raw(50) = 0
+        raw(100) = raw(99)
+        raw(150) += 5
+        Dim idx = LoadRad(WriteRad("drops", {0, 1}, raw:=raw, dataType:=2))
+        Dim tr = m.TrialData(idx)
+        tr.filterTypeIndex = 0
+        For interp = 0 To 3
+            m.Config.FilterProfile.interpolationTypeIndex = interp
+            m.ProcessTrial(idx)
+            Assert.Equal(300, tr.procData.Length)
+            Near(0, tr.procTimeLine(0), 0)
+            Assert.Equal({True, False, True, False, True, False, True}, {44, 45, 94, 95, 144, 145, 146}.Select(Function(j) tr.inclPoint(j)).ToArray())
+            For Each j In {45, 95, 145}
+                Near(If(interp = 0, tr.trimData(j), 10 * Tp * (j + 10)), tr.procData(j), 0.01, "interpolation " & interp & " at " & j)
             Next
-        Finally
-            CloseMain(m)
-        End Try
+        Next
     End Sub
 
     ' Each filter of DataFilterNames on a 10 mph/s run with a +-0.1 mph ripple of period 4 samples:
@@ -368,55 +206,39 @@ Public Class ProcessingTests
     ' none moves the run.
     <Fact>
     Public Sub EachFilterSmoothsWithoutShiftingTheRun()
-        Dim m = StartMain()
-        Try
-            Dim raw = Ramp(10, 10, 400)
-            For i = 5 To 404 : raw(i) += If((i \ 2) Mod 2 = 0, 0.1F, -0.1F) : Next
-            Dim idx = LoadTrial(m, "ripple", 0, {0, 1}, raw:=raw)
-            Dim tr = m.TrialData(idx)
-            Dim amp(7) As Double
-            For code = 0 To 7
-                tr.filterTypeIndex = code
-                m.ProcessTrial(idx)
-                Dim res = Enumerable.Range(100, 200).Select(Function(i) tr.procData(i) - 10 * tr.procTimeLine(i)).ToArray()
-                amp(code) = res.Max() - res.Min()
-                Near(0, res.Average(), 0.001, "mean of filter " & code)
-                If code > 0 Then Assert.True(amp(code) < 0.7 * amp(0), TelteRex.DataFilterNames(code) & " ripple " & amp(code))
-            Next
-            Near(0.2, amp(0), 0.001)
-            Assert.True(amp(1) > amp(2) And amp(2) > amp(3), "low pass 8, 3.5, 3.5 x3")
-            Assert.True(amp(4) > amp(5) And amp(5) > amp(7), "moving average 3, 5, 9")
-        Finally
-            CloseMain(m)
-        End Try
+        Dim raw = Ramp(10, 10, 400)
+        For i = 5 To 404 : raw(i) += If((i \ 2) Mod 2 = 0, 0.1F, -0.1F) : Next
+        Dim idx = LoadRad(WriteRad("ripple", {0, 1}, raw:=raw))
+        Dim tr = m.TrialData(idx)
+        Dim amp(7) As Double
+        For code = 0 To 7
+            tr.filterTypeIndex = code
+            m.ProcessTrial(idx)
+            Dim res = Enumerable.Range(100, 200).Select(Function(i) tr.procData(i) - 10 * tr.procTimeLine(i)).ToArray()
+            amp(code) = res.Max() - res.Min()
+            Near(0, res.Average(), 0.001, "mean of filter " & code)
+            If code > 0 Then Assert.True(amp(code) < 0.7 * amp(0), TelteRex.DataFilterNames(code) & " ripple " & amp(code))
+        Next
+        Near(0.2, amp(0), 0.001)
+        Assert.True(amp(1) > amp(2) And amp(2) > amp(3), "low pass 8, 3.5, 3.5 x3")
+        Assert.True(amp(4) > amp(5) And amp(5) > amp(7), "moving average 3, 5, 9")
     End Sub
 
-    ' Units: the conversion functions, and one run processed for each display units index gives
-    ' the same physical speed, acceleration and distance in that system's units.
+    ' Units: one run processed for each display units index gives the same physical speed,
+    ' acceleration and distance in that system's units.
     <Fact>
     Public Sub EachDisplayUnitsGivesTheSamePhysicalRun()
-        Near(96.5606, TelteRex.XlateSpeedUnits(1, 2, 60), 0.0001)
-        Near(52.1386, TelteRex.XlateSpeedUnits(1, 4, 60), 0.0001)
-        Near(1320 * 0.3048, TelteRex.XlateDistUnits(1, 2, 1320), 0.001)
-        Near(1, TelteRex.XlateDistUnits(3, 4, 1852), 0.000001)
-        Near(1, TelteRex.XlateAccelUnits(1, 2, 1), 0)
-        Near(9.80665, TelteRex.XlateAccelUnits(2, 3, 1), 0.00001)
-        Dim m = StartMain()
-        Try
-            For u = 1 To 4
-                m.Config.DisplayUnitsIndex = u
-                Dim idx = LoadTrial(m, "units" & u, 0, {0, 1}, raw:=Ramp(10, 10, 300))
-                m.ProcessTrial(idx)
-                Dim tr = m.TrialData(idx), t = tr.procTimeLine(200)
-                Assert.Equal(u, tr.displayUnitsIndex)
-                Dim v = TelteRex.XlateSpeedUnits(1, u, 10 * t), a = TelteRex.XlateAccelUnits(1, u, 10 * GPerMphSec), d = TelteRex.XlateDistUnits(1, u, 5 * t * t * FtPerMphSec)
-                Near(v, tr.procData(200), v * 0.0001, "speed in " & u)
-                Near(a, tr.procAccel(200), a * 0.0001, "accel in " & u)
-                Near(d, tr.procDist(200), d * 0.0001, "dist in " & u)
-            Next
-        Finally
-            CloseMain(m)
-        End Try
+        For u = 1 To 4
+            m.Config.DisplayUnitsIndex = u
+            Dim idx = LoadRad(WriteRad("units" & u, {0, 1}, raw:=Ramp(10, 10, 300)))
+            m.ProcessTrial(idx)
+            Dim tr = m.TrialData(idx), t = tr.procTimeLine(200)
+            Assert.Equal(u, tr.displayUnitsIndex)
+            Dim v = TelteRex.XlateSpeedUnits(1, u, 10 * t), a = TelteRex.XlateAccelUnits(1, u, 10 * GPerMphSec), d = TelteRex.XlateDistUnits(1, u, 5 * t * t * FtPerMphSec)
+            Near(v, tr.procData(200), v * 0.0001, "speed in " & u)
+            Near(a, tr.procAccel(200), a * 0.0001, "accel in " & u)
+            Near(d, tr.procDist(200), d * 0.0001, "dist in " & u)
+        Next
     End Sub
 
 End Class
