@@ -453,8 +453,7 @@ Partial Public Class SetupForm
         '   Used to determine if the Save warning should be issued
 
         Try
-            ' OK and Apply read this flag to decide whether stored trials are converted, so it is
-            ' set before any early return below.
+            ' Set before any early return below; SaveConfig converts the trials when the units change.
             displayUnitsChanged = DisplayUnitsComboBox.SelectedIndex <> Me.Main.Config.DisplayUnitsIndex - 1
 
             'Compare ATSII Gun Check
