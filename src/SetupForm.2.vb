@@ -245,11 +245,11 @@ Partial Public Class SetupForm
                 Me.Main.TrialMath.TranslateDataUnits(Me.Main.TrialData(index), 5, Me.Main.TrialData(index).displayUnitsIndex, Me.Main.Config.DisplayUnitsIndex)
                 Me.Main.MarkTrialChanged(index, True)
             End If
-            ' Stats are reset to factory defaults and recomputed so that they follow
-            ' the new units.
-            Me.Main.Stats.LoadFactoryDefaultStats()
-            Me.Main.Stats.UpdateStats()                 'Update the stats to the new units
         Next
+        ' Stats are reset to factory defaults and recomputed so that they follow
+        ' the new units.
+        Me.Main.Stats.LoadFactoryDefaultStats()
+        Me.Main.Stats.UpdateStats()                 'Update the stats to the new units
         Me.Main.Graph.ReBuildGraph()                    'Display Units have changed, need to rebuild the graph
     End Sub
 
@@ -453,9 +453,6 @@ Partial Public Class SetupForm
         '   Used to determine if the Save warning should be issued
 
         Try
-            ' Set before any early return below; SaveConfig converts the trials when the units change.
-            displayUnitsChanged = DisplayUnitsComboBox.SelectedIndex <> Me.Main.Config.DisplayUnitsIndex - 1
-
             'Compare ATSII Gun Check
             If ATSIIGunTypeRadioButton.Checked <> Me.Main.Config.ATSIIGunUsed Then
                 Return True                             'It's Different
@@ -486,7 +483,8 @@ Partial Public Class SetupForm
             End If
 
             'Compare Display Units
-            If displayUnitsChanged Then
+            If DisplayUnitsComboBox.SelectedIndex <> Me.Main.Config.DisplayUnitsIndex - 1 Then
+                displayUnitsChanged = True
                 Return True                             'There are changes
             End If
 
