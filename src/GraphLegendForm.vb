@@ -105,9 +105,14 @@ Public Class GraphLegendForm
         ' imgG.
         Dim g As Graphics = Me.CreateGraphics()
         Dim img As Image = New Bitmap(r.Width, r.Height, g) ' declaration of size and graphics type for the output image
+        g.Dispose()
+        Dim imgG As Graphics = Nothing
+        Dim p1 As Pen = Nothing
+        Dim p2 As Pen = Nothing
+        Dim sb As SolidBrush = Nothing
 
         Try
-            Dim imgG As Graphics = Graphics.FromImage(img) ' further declaration of the graphic image type for the output image
+            imgG = Graphics.FromImage(img) ' further declaration of the graphic image type for the output image
 
             ' get the trial color and point symbol:
             Dim c As Color = GetLegendColor(trialindex)
@@ -121,9 +126,9 @@ Public Class GraphLegendForm
             Dim symbSize As Single = 6 ' nominal size of our symbol (length of sides, diameters)
 
             ' create a variety of pens and brushes for graphics
-            Dim p1 As Pen = New Pen(c, ptSize)
-            Dim p2 As Pen = New Pen(c, ptSize + 0.1) ' slightly different width for alternative drawing method
-            Dim sb As SolidBrush = New SolidBrush(c) ' brush for solid point types
+            p1 = New Pen(c, ptSize)
+            p2 = New Pen(c, ptSize + 0.1) ' slightly different width for alternative drawing method
+            sb = New SolidBrush(c) ' brush for solid point types
 
             ' With a height of 22, this gives 22 / 2 - 0.1 = 10.9.
             Dim yCenter As Single = (r.Height / 2) - 0.1 ' center of the frame, with a slight adjustment
@@ -183,11 +188,14 @@ Public Class GraphLegendForm
                     Dim parray As PointF() = {p0, p10, p20} ' put the three points into an array that we will use for the triangle
                     imgG.FillPolygon(sb, parray)
             End Select
-            p1.Dispose()
-            sb.Dispose()
 
         Catch ex As Exception
             log.LogException(ex)
+        Finally
+            If p1 IsNot Nothing Then p1.Dispose()
+            If p2 IsNot Nothing Then p2.Dispose()
+            If sb IsNot Nothing Then sb.Dispose()
+            If imgG IsNot Nothing Then imgG.Dispose()
         End Try
 
         Return img
