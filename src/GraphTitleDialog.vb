@@ -13,6 +13,10 @@ Public Class GraphTitleDialog
     ''' The state at load time. Cancel re-applies it when titledata has changed.
     ''' </summary>
     Private savedtitledata As GraphTextDatum
+    ''' <summary>
+    ''' The last preview Font built by UpdateSubFont, released when the next one replaces it.
+    ''' </summary>
+    Private subpreviewfont As Font
 
     ''' <summary>
     ''' The collaborators are taken from main before InitializeComponent runs. The designer code
@@ -626,6 +630,10 @@ Public Class GraphTitleDialog
             LeftBottomTitleTextBox.Font = newfont
             CenterBottomTitleTextBox.Font = newfont
             RightBottomTitleTextBox.Font = newfont
+            If subpreviewfont IsNot Nothing Then
+                subpreviewfont.Dispose()
+            End If
+            subpreviewfont = newfont
             ' The boxes preview the graph text color as well as the font.
             LeftSubTitleTextBox.ForeColor = titledata.graphCurrentTextColor
             CenterSubTitleTextBox.ForeColor = titledata.graphCurrentTextColor
