@@ -134,12 +134,18 @@ Public Class GunAutoSearchForm
             End If
 
             'Try Config Port/Baud
-            main.SerialPort1.PortName = main.Config.SelectedInputPort
-            ComPortTextBox.Text = main.Config.SelectedInputPort
-            ' A non-numeric configured baud rate throws here. The outer Catch logs it and the full
-            ' scan is skipped.
-            main.SerialPort1.BaudRate = CInt(main.Config.SerialPortBaudRate)
-            BaudRateTextBox.Text = main.Config.SerialPortBaudRate
+            Try
+                main.SerialPort1.PortName = main.Config.SelectedInputPort
+                ComPortTextBox.Text = main.Config.SelectedInputPort
+                ' A missing port name or non-numeric configured baud rate throws here, and the
+                ' search goes straight to the full scan.
+                main.SerialPort1.BaudRate = CInt(main.Config.SerialPortBaudRate)
+                BaudRateTextBox.Text = main.Config.SerialPortBaudRate
+            Catch ex As Exception
+                SearchingLabel.ForeColor = Color.Red
+                SearchingLabel.Text = "Selected port not available."
+                GoTo port_not_available
+            End Try
             SearchingLabel.ForeColor = SystemColors.WindowText
             SearchingLabel.Text = "Searching current settings..."
             Try
