@@ -135,9 +135,9 @@ Public Class GunDataTestForm
                 'store data in the buffer
                 receiveBuf(it) = newData
                 it = it + 1
-                'if the buffer is full, just restart the timer, otherwise continue
+                'if the buffer is full, stop reading and show the data, otherwise continue
                 If (it > receiveBuf.Length - 1) Then
-                    Exit Try
+                    Exit Do
                 End If
                 'change data active label as needed
                 If Not receiveActive Then
