@@ -512,9 +512,9 @@ Partial Public Class Main
 
             For Each scr In Screen.AllScreens
                 rect = scr.Bounds
-                ' The saved top-left corner counts as visible if it lies left of and above the
-                ' bottom-right corner of any screen.
-                If intLeft < rect.Right And intTop < rect.Bottom Then
+                ' The saved top-left corner counts as visible if it lies within the bounds of
+                ' any screen.
+                If intLeft >= rect.Left And intLeft < rect.Right And intTop >= rect.Top And intTop < rect.Bottom Then
                     inside = True
                     Exit For
                 End If
