@@ -522,6 +522,7 @@ Partial Public Class Main
                 Dim prnStatsTemp As Boolean
                 Dim prnTrialsTemp As Boolean
                 Dim pnrCommentsTemp As Boolean
+                Dim prnGraphTemp As Boolean
                 With PrintDocument1
                     .DefaultPageSettings = prnInfoPageSettings
                 End With
@@ -530,12 +531,13 @@ Partial Public Class Main
                 prnStatsTemp = prnPrintStats
                 prnTrialsTemp = prnPrintTrials
                 pnrCommentsTemp = prnPrintComments
+                prnGraphTemp = prnPrintGraph
 
                 With PrintPreviewDialog1
                     .Document = PrintDocument1
                 End With
-                ' prnItem is reset to 1 before every preview. prnPrintGraph is forced on but is
-                ' not part of the save and restore.
+                ' prnItem is reset to 1 before every preview. prnPrintGraph is forced on and is
+                ' saved and restored with the others.
                 prnItem = 1
                 prnPrintGraph = True
                 prnPrintStats = True
@@ -546,6 +548,7 @@ Partial Public Class Main
                 prnPrintStats = prnStatsTemp
                 prnPrintTrials = prnTrialsTemp
                 prnPrintComments = pnrCommentsTemp
+                prnPrintGraph = prnGraphTemp
             End If
         Catch ex As Exception
             log.LogException(ex)
