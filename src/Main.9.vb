@@ -167,7 +167,8 @@ StartFileName:
             If printData = True Then
                 ' This will be cleaned up in the BeginPrint event of the print document
                 PrintDocument1.DocumentName = "TelteRex Info"
-                PrintDocument1.PrinterSettings = prnPrinterSettings
+                PrintDocument1.PrinterSettings = CType(prnPrinterSettings.Clone(), Printing.PrinterSettings)
+                PrintDocument1.PrinterSettings.Copies = 1S
                 ' Copies are made by printing the whole document Copies times. Each Print call
                 ' raises BeginPrint, which resets the section indexes so every copy starts at the
                 ' beginning.
@@ -178,7 +179,8 @@ StartFileName:
 
             If prnPrintGraph = True And prnOpts.printGraphPreview = False Then
                 PrintDocument2.DocumentName = "TelteRex Graph"
-                PrintDocument2.PrinterSettings = prnPrinterSettings
+                PrintDocument2.PrinterSettings = CType(prnPrinterSettings.Clone(), Printing.PrinterSettings)
+                PrintDocument2.PrinterSettings.Copies = 1S
                 ' appending " - Graph" to the file name to ensure different files name from info print if selected.
                 If printData = True And prnPrinterSettings.PrintToFile = True Then
                     Dim ext As String = Path.GetExtension(PrintDocument2.PrinterSettings.PrintFileName)
@@ -191,10 +193,10 @@ StartFileName:
                 Next
             End If
 
-            prnOpts.Dispose()
-
         Catch ex As Exception
             log.LogException(ex)
+        Finally
+            If prnOpts IsNot Nothing Then prnOpts.Dispose()
         End Try
 
     End Sub
@@ -353,10 +355,11 @@ StartFileName:
             Dim dPiy As Integer = CInt(Graph.Graph.PeUserInterface.Dialog.ExportImageDpi * (imageHeight / 100.0F))
 
             ' Local bmp is an image in memory scaled to the required size. 
-            Dim bmp As Image = Graph.Graph.PeFunction.Image.BitmapToImage(dPix, dPiy)
+            Using bmp As Image = Graph.Graph.PeFunction.Image.BitmapToImage(dPix, dPiy)
 
-            ' draw the image.
-            graphics.DrawImage(bmp, prnGraphPageSettings.Margins.Left, prnGraphPageSettings.Margins.Top)
+                ' draw the image.
+                graphics.DrawImage(bmp, prnGraphPageSettings.Margins.Left, prnGraphPageSettings.Margins.Top)
+            End Using
             ' The graph always prints as a single page.
             e.HasMorePages = False
 
