@@ -247,7 +247,7 @@ Public Class MessageHandler
 
             ' The length field counts command id, antenna number and config bytes. An 11-byte
             ' frame must carry 3, leaving one config byte.
-            Dim indicatedLength As Object = msgstr(4) + (msgstr(5) << 8)
+            Dim indicatedLength As Object = msgstr(4) + (CInt(msgstr(5)) << 8)
             If indicatedLength <> (msgstr.Length - 8) Then
                 Return ReturnValue
             End If
@@ -326,9 +326,10 @@ Public Class MessageHandler
                 If i Mod 2 = 0 Then
                     CalculateChecksum += msgstr(i)
                 Else
-                    CalculateChecksum += (msgstr(i) << 8)
+                    CalculateChecksum += (CInt(msgstr(i)) << 8)
                 End If
             Next
+            CalculateChecksum = CalculateChecksum And &HFFFF
         Catch ex As Exception
             log.LogException(ex)
         End Try
@@ -372,6 +373,7 @@ Public Class MessageHandler
             Next
         Catch ex As Exception
             log.LogException(ex)
+            Throw
         End Try
 
         Return byteData
@@ -460,7 +462,11 @@ Public Class MessageHandler
                             MessageReceiveState = MessageState.ANTENNANUM
                         Case MessageState.ANTENNANUM
                             MsgReceived.AntennaNum = msgbyte(i)
-                            MessageReceiveState = MessageState.CONFIGVALUES
+                            If MsgPayloadLength > 0 Then
+                                MessageReceiveState = MessageState.CONFIGVALUES
+                            Else
+                                MessageReceiveState = MessageState.CHECKSUMLSB
+                            End If
                         Case MessageState.CONFIGVALUES
                             MsgReceived.ConfigValue(MsgPayloadCount) = msgbyte(i)
                             MsgPayloadCount += 1
