@@ -175,6 +175,7 @@ Public Class StatisticsSetupForm
                     Stats.StatsList.ListFormatColumns = False
                     Stats.DataGridView.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
                     Stats.UpdateStats()
+                    statChanged = True
                 End If
                 If FormatColumnsCheckBox.Checked Then FormatColumnsCheckBox.Checked = False
             Else
@@ -182,6 +183,7 @@ Public Class StatisticsSetupForm
                     Stats.StatsList.ListFormatColumns = True
                     Stats.DataGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                     Stats.UpdateStats()
+                    statChanged = True
                 End If
                 If FormatColumnsCheckBox.Checked = False Then FormatColumnsCheckBox.Checked = True
 
@@ -280,7 +282,7 @@ Public Class StatisticsSetupForm
             CopyStat(idx)
 
             ' update displayed list
-            If AddListRadioButton.Checked Then
+            If AddListRadioButton.Checked Or idx >= StatsListBox.Items.Count Then
                 StatsListBox.Items.Add(Stats.StatsList.StatHeader1Text(idx))
             Else
                 StatsListBox.Items(idx) = Stats.StatsList.StatHeader1Text(idx)
@@ -447,7 +449,7 @@ Public Class StatisticsSetupForm
                 ' Saving as user default renames the list to the user default name, in the model
                 ' and in the text box.
                 Stats.StatsList.ListTextName = statsUserDefaultStatListTextName
-                Stats.StatsList.ListDisplayUnitsIndex = RolloutUnitsComboBox.SelectedIndex
+                Stats.StatsList.ListDisplayUnitsIndex = config.DisplayUnitsIndex
                 ListNameTextBox.Text = statsUserDefaultStatListTextName
                 Stats.SaveStatisticsList(statsUserDefaultStatListFileName)
                 statChanged = False
