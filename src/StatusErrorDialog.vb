@@ -4,6 +4,7 @@ Public Class StatusErrorDialog
 
     Public Sub New(ByRef main As Main)
         Me.main = main
+        Me.log = main.log
 
         InitializeComponent()
     End Sub
