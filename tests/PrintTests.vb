@@ -143,9 +143,11 @@ Public Class PrintTests
                                                                        preview.Close()
                                                                    End Sub)
         Steps(count, count)
+        m.prnPrintGraph = False
         m.InfoPreviewMenuItem.PerformClick()
         m.GraphPreviewMenuItem.PerformClick()
         Assert.Equal({3, 1}, counts)
+        Assert.False(m.prnPrintGraph)
     End Sub
 
     <Fact>

@@ -18,6 +18,10 @@ Public Class StartTests
         CloseMain(m)
         Assert.True(m.IsDisposed)
         Assert.Equal(New Point(33, 44), TelteRex.My.MySettings.Default.MainLoc)
+        ' saved on a monitor left of this one, now gone
+        TelteRex.My.MySettings.Default.MainLoc = New Point(-3000, 44)
+        m = StartMain()
+        Assert.Equal(Screen.PrimaryScreen.WorkingArea.Location, m.Location)
     End Sub
 
     ' J1 and J30 as a user runs them, the program in a process of its own with a new user folder:

@@ -57,11 +57,11 @@ Public Class StatisticsTests
         Assert.True(m.IsThisTrialSelected(slow) And Not m.IsThisTrialSelected(fast))
     End Sub
 
-    ' J23: Statistics > Setup: a 0-30 mph time stat added, then replaced by 0-50 mph, the 0-100 mph
-    ' stat deleted, a 1 ft rollout and the rows layout; the list saved and, after Restore Factory,
-    ' loaded back (the paths below the file dialogs). The exit prompt saves it as the user default,
-    ' which the next start shows, also after a Transpose from the menu only; Restore User brings
-    ' it back after Restore Factory.
+    ' J23: Statistics > Setup: a 0-30 mph time stat added, then replaced by 0-50 mph and, with
+    ' nothing selected, added again; that one and the 0-100 mph stat deleted, a 1 ft rollout and
+    ' the rows layout; the list saved and, after Restore Factory, loaded back (the paths below the
+    ' file dialogs). The exit prompt saves it as the user default, which the next start shows,
+    ' also after a Transpose from the menu only; Restore User brings it back after Restore Factory.
     <Fact>
     Public Sub StatsSetupEditsAndLists()
         Dim userSlm = Path.Combine(TelteRex.SysConfigModule.userAppDataPath, TelteRex.SysConfigModule.statsUserDefaultStatListFileName)
@@ -91,6 +91,8 @@ Public Class StatisticsTests
                 Assert.Equal(11, m.Stats.StatsList.StatName.Length)
                 Assert.Equal("0-50 mph Time", f.StatsListBox.Items(10))
                 f.ClearAllMenuItem.PerformClick()
+                f.AddListButton.PerformClick()
+                Assert.Equal("0-50 mph Time", f.StatsListBox.Items(11))
                 f.StatsListBox.Focus()
                 f.StatsListBox.SetSelected(1, True)
                 f.DeleteSelectedStatsMenuItem.PerformClick()
