@@ -327,7 +327,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim reply As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(reply, 84, 0) Then
+            If msg.SendMessage(reply, MsgCommandID.ResetGun, 0) Then
                 Dim value As String = reply.StringReturnValue
                 'Set the timer interval for a long delay
                 StartDelayTimer.Interval = MessageGunResetDelay
@@ -360,7 +360,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim result As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(result, 37, 0) Then
+            If msg.SendMessage(result, MsgCommandID.GetProductID, 0) Then
                 reply = result.StringReturnValue
             Else
                 log.LogEvent("Message error in GetProductID", 1)
@@ -386,7 +386,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim result As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(result, 79, 0) Then
+            If msg.SendMessage(result, MsgCommandID.GetProductType, 0) Then
                 reply = result.StringReturnValue
             Else
                 log.LogEvent("Message error in GetProductType", 1)
@@ -413,7 +413,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim result As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(result, 22, 0) Then
+            If msg.SendMessage(result, MsgCommandID.GetMemoryTime, 0) Then
                 reply = result.IntegerReturnValue
             Else
                 log.LogEvent("Message error in GetMemorySize", 1)
@@ -439,7 +439,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim result As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(result, 81, 0) Then
+            If msg.SendMessage(result, MsgCommandID.GetSwVersion, 0) Then
                 reply = result.StringReturnValue
             Else
                 log.LogEvent("Message error in GetSwVersion", 1)
@@ -462,7 +462,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim result As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(result, 82, 0) Then
+            If msg.SendMessage(result, MsgCommandID.GetHwVersion, 0) Then
                 reply = result.StringReturnValue
             Else
                 log.LogEvent("Message error in GetHwVersion", 1)
@@ -485,7 +485,7 @@ Public Class AboutGunForm
             'Create the message container
             Dim result As New MessageResponseDatum
             'Send the message
-            If msg.SendMessage(result, 80, 0) Then
+            If msg.SendMessage(result, MsgCommandID.GetSerialNum, 0) Then
                 reply = result.StringReturnValue
             Else
                 log.LogEvent("Message error in GetSerialNum", 1)

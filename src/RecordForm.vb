@@ -1153,7 +1153,7 @@ Public Class RecordForm
             Dim response As New MessageResponseDatum
             ' 1 turns the trigger on and 0 turns it off. The reply value is read but not checked;
             ' UpdateTriggerStatus reads the state back from the gun.
-            If msg.SendMessage(response, &HAA, triggerval) Then
+            If msg.SendMessage(response, MsgCommandID.SetTrigger, triggerval) Then
                 Dim statusval As Integer = response.IntegerReturnValue
             Else
                 If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetTrigger", 1)
@@ -1223,7 +1223,7 @@ Public Class RecordForm
         Try
             Dim response As New MessageResponseDatum
             ' 0 is Off, 1 Auto and 2 Prompt, matching the values UpdateSaveModeStatus decodes.
-            If msg.SendMessage(response, &H89, value) Then
+            If msg.SendMessage(response, MsgCommandID.SetSaveMode, value) Then
                 ' Don't need to check return value since subsequent status
                 '  check will show if error occured.  If error occurs gracefull
                 '  exite return value checked here would produce error message
@@ -1282,7 +1282,7 @@ Public Class RecordForm
         Try
             Dim response As New MessageResponseDatum
             ' 1 is on and 0 is off, matching the values UpdateOverWriteStatus decodes.
-            If msg.SendMessage(response, &HA0, value) Then
+            If msg.SendMessage(response, MsgCommandID.SetOverWrite, value) Then
                 Dim returnval As Integer = response.IntegerReturnValue
             Else
                 If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetOverWriteMode", 1)
@@ -1341,7 +1341,7 @@ Cont:   Me.Cursor = Cursors.Default
         Dim statusval As Integer = 0
         Try
             Dim response As New MessageResponseDatum
-            If msg.SendMessage(response, &H2A, 0) Then
+            If msg.SendMessage(response, MsgCommandID.GetTrigger, 0) Then
                 statusval = response.IntegerReturnValue
                 If statusval = 0 Then
                     TriggerStatusLabel.Text = "OFF"
@@ -1377,7 +1377,7 @@ Cont:   Me.Cursor = Cursors.Default
         Dim statusval As Integer = 0
         Try
             Dim response As New MessageResponseDatum
-            If msg.SendMessage(response, &H9, 0) Then
+            If msg.SendMessage(response, MsgCommandID.GetSaveMode, 0) Then
                 statusval = response.IntegerReturnValue
                 If statusval = 0 Then
                     SaveLabel.Text = "OFF"
@@ -1414,7 +1414,7 @@ Cont:   Me.Cursor = Cursors.Default
         Dim statusval As Integer = 0
         Try
             Dim response As New MessageResponseDatum
-            If msg.SendMessage(response, &H20, 0) Then
+            If msg.SendMessage(response, MsgCommandID.GetOverWrite, 0) Then
                 statusval = response.IntegerReturnValue
 
                 If statusval = 0 Then

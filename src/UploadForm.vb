@@ -616,7 +616,7 @@ Partial Public Class UploadForm
             End If
 
             '###Get the amount of available memory in the radar gun
-            If msg.SendMessage(trialdata, 22, 0) Then
+            If msg.SendMessage(trialdata, MsgCommandID.GetMemoryTime, 0) Then
                 ' The gun reports the time left in seconds. Hours are folded into minutes.
                 ' Example: 3725 s is 1 h 2 m 5 s and is shown as "62 m 05 s".
                 span = TimeSpan.FromSeconds(trialdata.IntegerReturnValue)
@@ -632,7 +632,7 @@ Partial Public Class UploadForm
             End If
 
             '###Get the number of stored trials in the radar gun
-            If msg.SendMessage(trialdata, 33, 0) Then
+            If msg.SendMessage(trialdata, MsgCommandID.GetNumTrials, 0) Then
                 trialCount = trialdata.IntegerReturnValue
                 NumTrialsLabel.Text &= trialCount
             Else
@@ -674,7 +674,7 @@ Partial Public Class UploadForm
                     isDeleted = False
                     ' 162 selects a trial and the gun echoes the trial number. The following 35
                     ' (length) and 39 (delete status) requests apply to the selected trial.
-                    If msg.SendMessage(trialdata, 162, trialnum) Then
+                    If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, trialnum) Then
                         trialplace = trialdata.IntegerReturnValue
                         If trialplace <> trialnum Then
                             log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & trialnum, 1)
@@ -695,7 +695,7 @@ Partial Public Class UploadForm
                         End If
                     End If
 
-                    If msg.SendMessage(trialdata, 35, 0) Then
+                    If msg.SendMessage(trialdata, MsgCommandID.GetTrialLength, 0) Then
                         trialLength = trialdata.IntegerReturnValue
                     Else
                         log.LogEvent("Message error in Upload.GetTrialLength, Trial " & trialnum, 1)
@@ -706,7 +706,7 @@ Partial Public Class UploadForm
                         End If
                     End If
 
-                    If msg.SendMessage(trialdata, 39, 0) Then
+                    If msg.SendMessage(trialdata, MsgCommandID.GetDeleteStatus, 0) Then
                         isDeleted = trialdata.IntegerReturnValue <> 0
                     Else
                         log.LogEvent("Message error in Upload.GetDeleteStatus, Trial " & trialnum, 1)
@@ -746,7 +746,7 @@ retFunction:
 
         Try
             trialdata = New MessageResponseDatum
-            If msg.SendMessage(trialdata, 162, rownum + 1) Then
+            If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, rownum + 1) Then
                 If trialdata.IntegerReturnValue <> rownum + 1 Then
                     log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & rownum + 1, 1)
                     If MessageBox.Show("Return Error in Selecting Trial " & rownum + 1 & ".  Continue?", _
@@ -765,7 +765,7 @@ retFunction:
             End If
 
             With DataGridView
-                If msg.SendMessage(trialdata, 167, 1) Then
+                If msg.SendMessage(trialdata, MsgCommandID.SetDeleteStatus, 1) Then
                     If trialdata.IntegerReturnValue <> 1 Then
                         log.LogEvent("Return error in Upload.DeleteTrial, Trial " & rownum + 1, 1)
                         MessageBox.Show("Return Error in Deleting Trial " & rownum + 1 & ".", _
@@ -796,7 +796,7 @@ retFunction:
 
         Try
             trialdata = New MessageResponseDatum
-            If msg.SendMessage(trialdata, 162, rownum + 1) Then
+            If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, rownum + 1) Then
                 If trialdata.IntegerReturnValue <> rownum + 1 Then
                     log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & rownum + 1, 1)
                     If MessageBox.Show("Return Error in Selecting Trial " & rownum + 1 & ".  Continue?", _
@@ -815,7 +815,7 @@ retFunction:
             End If
 
             With DataGridView
-                If msg.SendMessage(trialdata, 167, 0) Then
+                If msg.SendMessage(trialdata, MsgCommandID.SetDeleteStatus, 0) Then
                     If trialdata.IntegerReturnValue <> 0 Then
                         log.LogEvent("Return error in Upload.UnDeleteTrial, Trial " & rownum + 1, 1)
                         MessageBox.Show("Return Error in UnDeleting Trial " & rownum + 1 & ".", _
@@ -888,7 +888,7 @@ retFunction:
             ' earlier run, then shows the status box.
             SetPackState(0)
             SetPackState(1)
-            If msg.SendMessage(trialdata, 169, 1) Then
+            If msg.SendMessage(trialdata, MsgCommandID.SetPack, 1) Then
                 status = trialdata.IntegerReturnValue
             Else
                 If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", 1)
@@ -910,7 +910,7 @@ retFunction:
                             PackCompleteTimer.Start()
                         Else
                             SetPackState(4)
-                            If msg.SendMessage(trialdata, 169, 0) Then
+                            If msg.SendMessage(trialdata, MsgCommandID.SetPack, 0) Then
                                 status = trialdata.IntegerReturnValue
                             Else
                                 If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", 1)
@@ -919,7 +919,7 @@ retFunction:
                             End If
                         End If
                     Else
-                        If msg.SendMessage(trialdata, 169, 0) Then
+                        If msg.SendMessage(trialdata, MsgCommandID.SetPack, 0) Then
                             status = trialdata.IntegerReturnValue
                         Else
                             If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", 1)
@@ -1035,7 +1035,7 @@ retFunction:
             trialdata = New MessageResponseDatum
 
             '###Save the gun stored trial to the gun's Flash memory.
-            If msg.SendMessage(trialdata, 138, 0) Then
+            If msg.SendMessage(trialdata, MsgCommandID.SaveRecordToFlash, 0) Then
                 status = trialdata.IntegerReturnValue
             Else
                 If logVerboseMode Then log.LogEvent("Message error in Upload.SaveRecordToFlash", 1)
@@ -1313,7 +1313,7 @@ retFunction:
             ' queries and a timeout at about 5000 ms.
             packTryCount -= 1
             If packTryCount > 0 Then
-                If msg.SendMessage(response, 41, 0) Then
+                If msg.SendMessage(response, MsgCommandID.GetPackStatus, 0) Then
                     ' A reply of 0 means the gun has finished packing.
                     If response.IntegerReturnValue = 0 Then
                         SetPackState(2)
@@ -1364,7 +1364,7 @@ retFunction:
         Try
             response = "----"
             data = New MessageResponseDatum
-            If msg.SendMessage(data, 38, 0) Then
+            If msg.SendMessage(data, MsgCommandID.GetUploadRate, 0) Then
                 rate = data.IntegerReturnValue
                 If rate = 0 Then
                     response = "Live"
@@ -1418,7 +1418,7 @@ retFunction:
                     invalidGridSelection = True
 
                     '###Select the trial.
-                    If msg.SendMessage(trialdata, 162, trialnum + 1) Then
+                    If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, trialnum + 1) Then
                         If trialdata.IntegerReturnValue <> trialnum + 1 Then
                             log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & trialnum + 1, 1)
                             If MessageBox.Show("Return Error in Selecting Trial " & trialnum + 1 & ".  Continue?", _
@@ -1440,7 +1440,7 @@ retFunction:
                     End If
 
                     '###Get Trial length.
-                    If msg.SendMessage(trialdata, 35, 0) Then
+                    If msg.SendMessage(trialdata, MsgCommandID.GetTrialLength, 0) Then
 
                         trialLength = trialdata.IntegerReturnValue
                         UploadProgressBar.Maximum = trialLength
@@ -1455,7 +1455,7 @@ retFunction:
                     End If
 
                     '###Get deleted trial status.
-                    If msg.SendMessage(trialdata, 39, 0) Then
+                    If msg.SendMessage(trialdata, MsgCommandID.GetDeleteStatus, 0) Then
                         uploadIsDeleted = trialdata.IntegerReturnValue
                     Else
                         log.LogEvent("Message error in Upload.GetDeleteStatus, Trial " & trialnum + 1, 1)
@@ -1483,7 +1483,7 @@ retFunction:
                             ' not through the return of this call.
                             UploadTimeoutTimer.Start()
                             UploadReceiveTimer.Start()
-                            msg.SendMessage(trialdata, 164, 1)
+                            msg.SendMessage(trialdata, MsgCommandID.SetUpload, 1)
 
                             ' Busy-waits while pumping messages, so the Cancel button and both
                             ' timers can run. A cancel sends 164 with 0 and expects 0 back. Any
@@ -1493,7 +1493,7 @@ retFunction:
                                     If Not uploadCancel Then
                                         Exit Do
                                     End If
-                                    If msg.SendMessage(trialdata, 164, 0) Then
+                                    If msg.SendMessage(trialdata, MsgCommandID.SetUpload, 0) Then
                                         If trialdata.IntegerReturnValue <> 0 Then
                                             uploadCancelError = True
                                             log.LogEvent("Error in Upload Cancel Message response.", 1)
@@ -1522,7 +1522,7 @@ retFunction:
                             ' the whole batch.
                             If uploadAbort Then
                                 'stop the Radar Gun Upload with ACK 0
-                                msg.SendMessage(trialdata, &HA4, 0)
+                                msg.SendMessage(trialdata, MsgCommandID.SetUpload, 0)
 
                                 Dim answer As Windows.Forms.DialogResult = MessageBox.Show("Upload Aborted due to error.  Process available data anyway?", _
                                              "Upload Error", _
@@ -1535,7 +1535,7 @@ retFunction:
                                 End If
                             ElseIf uploadSizeError Then
                                 'stop the Radar Gun Upload with ACK 0
-                                msg.SendMessage(trialdata, &HA4, 0)
+                                msg.SendMessage(trialdata, MsgCommandID.SetUpload, 0)
 
                                 Dim answer As Windows.Forms.DialogResult = MessageBox.Show("Size error during upload.  Process available data anyway?", _
                                              "Upload Error", _
@@ -1557,7 +1557,7 @@ retFunction:
                                     Continue For
                                 End If
                             ElseIf uploadCancelError Then
-                                msg.SendMessage(trialdata, &HA4, 0)
+                                msg.SendMessage(trialdata, MsgCommandID.SetUpload, 0)
 
                                 Dim answer As Windows.Forms.DialogResult = MessageBox.Show("Error during Cancel Upload.  Process available data anyway?", _
                                              "Upload Error", _
@@ -1569,7 +1569,7 @@ retFunction:
                                     Continue For
                                 End If
                             ElseIf uploadWaitForDataError Then
-                                msg.SendMessage(trialdata, &HA4, 0)
+                                msg.SendMessage(trialdata, MsgCommandID.SetUpload, 0)
                                 If MessageBox.Show("No Data Received.", "Upload Error", _
                                                      MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Cancel Then
                                     Exit For
@@ -1697,7 +1697,7 @@ retFunction:
 
         Try
             response = New MessageResponseDatum
-            If msg.SendMessage(response, 166, rate) Then
+            If msg.SendMessage(response, MsgCommandID.SetUploadRate, rate) Then
                 If response.IntegerReturnValue <> rate Then
                     log.LogEvent("Error in Upload.SetUploadRate response.", 1)
                     MessageBox.Show("Error in Set Upload Rate response.", "Upload Error", _
