@@ -335,7 +335,7 @@ Public Class AboutGunForm
                 StartDelayTimer.Start()
                 Me.Cursor = Cursors.WaitCursor
             Else
-                log.LogEvent("Message error in SendReset", 1)
+                log.LogEvent("Message error in SendReset", LogType.Info)
             End If
 
         Catch ex As Exception
@@ -363,7 +363,7 @@ Public Class AboutGunForm
             If msg.SendMessage(result, MsgCommandID.GetProductID, 0) Then
                 reply = result.StringReturnValue
             Else
-                log.LogEvent("Message error in GetProductID", 1)
+                log.LogEvent("Message error in GetProductID", LogType.Info)
             End If
 
         Catch ex As Exception
@@ -389,7 +389,7 @@ Public Class AboutGunForm
             If msg.SendMessage(result, MsgCommandID.GetProductType, 0) Then
                 reply = result.StringReturnValue
             Else
-                log.LogEvent("Message error in GetProductType", 1)
+                log.LogEvent("Message error in GetProductType", LogType.Info)
             End If
 
         Catch ex As Exception
@@ -416,7 +416,7 @@ Public Class AboutGunForm
             If msg.SendMessage(result, MsgCommandID.GetMemoryTime, 0) Then
                 reply = result.IntegerReturnValue
             Else
-                log.LogEvent("Message error in GetMemorySize", 1)
+                log.LogEvent("Message error in GetMemorySize", LogType.Info)
             End If
 
         Catch ex As Exception
@@ -442,7 +442,7 @@ Public Class AboutGunForm
             If msg.SendMessage(result, MsgCommandID.GetSwVersion, 0) Then
                 reply = result.StringReturnValue
             Else
-                log.LogEvent("Message error in GetSwVersion", 1)
+                log.LogEvent("Message error in GetSwVersion", LogType.Info)
             End If
 
         Catch ex As Exception
@@ -465,7 +465,7 @@ Public Class AboutGunForm
             If msg.SendMessage(result, MsgCommandID.GetHwVersion, 0) Then
                 reply = result.StringReturnValue
             Else
-                log.LogEvent("Message error in GetHwVersion", 1)
+                log.LogEvent("Message error in GetHwVersion", LogType.Info)
             End If
 
         Catch ex As Exception
@@ -488,7 +488,7 @@ Public Class AboutGunForm
             If msg.SendMessage(result, MsgCommandID.GetSerialNum, 0) Then
                 reply = result.StringReturnValue
             Else
-                log.LogEvent("Message error in GetSerialNum", 1)
+                log.LogEvent("Message error in GetSerialNum", LogType.Info)
             End If
 
         Catch ex As Exception

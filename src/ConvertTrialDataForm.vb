@@ -753,7 +753,7 @@ Public Class ConvertTrialDataForm
             ' An empty result, which the builders also return after an exception, writes nothing
             ' and leaves any existing file as it is. Otherwise the file is overwritten.
             If dataString = "" Then
-                mainForm.log.LogEvent("Generate Raw Data File returned empty", 1)
+                mainForm.log.LogEvent("Generate Raw Data File returned empty", LogType.Info)
 
             Else
 
@@ -785,7 +785,7 @@ Public Class ConvertTrialDataForm
             ' As for the raw file, an empty result writes nothing and a non-empty one overwrites
             ' the file.
             If dataString = "" Then
-                mainForm.log.LogEvent("Generate Proc Data File returned empty", 1)
+                mainForm.log.LogEvent("Generate Proc Data File returned empty", LogType.Info)
 
             Else
                 ' Pass the file path and the file name to the StreamWriter constructor.

@@ -768,7 +768,7 @@ Public Class GraphForm
                 ' Trials must be added in order 0, 1, 2 and so on, so that the new trial's index
                 ' equals the last subset index. Trial 0 resets the graph to a single subset. Any
                 ' other index adds one subset.
-                log.LogEvent("Graph series index mismatch", 3)
+                log.LogEvent("Graph series index mismatch", LogType.SysErr)
                 MessageBox.Show("A Graphing mismatch error has occurred." & vbNewLine & "Please re-start the software before adding trials.", _
                                 "Software Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False

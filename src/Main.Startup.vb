@@ -220,7 +220,7 @@ Partial Public Class Main
             My.Settings.MainWinState = Me.WindowState
             My.Settings.LatestDataDirectory = latestDataDirectory
 
-            log.LogEvent("TelteRex exiting", 1)
+            log.LogEvent("TelteRex exiting", LogType.Info)
         Catch exp As Exception
             log.LogException(exp)
         End Try
@@ -427,15 +427,15 @@ Partial Public Class Main
 
             'Put A Banner In The Error Log
             Dim infoMsg As String = logSeparator
-            log.LogEvent(infoMsg, 1)
-            log.LogEvent(infoMsg, 1)
+            log.LogEvent(infoMsg, LogType.Info)
+            log.LogEvent(infoMsg, LogType.Info)
 
             infoMsg = My.Application.Info.AssemblyName() + "  " + "Starting..."
-            log.LogEvent(infoMsg, 1)
+            log.LogEvent(infoMsg, LogType.Info)
             infoMsg = My.Application.Info.Copyright
-            log.LogEvent(infoMsg, 1)
+            log.LogEvent(infoMsg, LogType.Info)
             infoMsg = "Software Version - " + CType(swVersion.Major, String) + "." + CType(swVersion.Minor, String) + "." + CType(swVersion.Build, String) + "." + CType(swVersion.Revision, String)
-            log.LogEvent(infoMsg, 1)
+            log.LogEvent(infoMsg, LogType.Info)
             logVerboseMode = My.Settings.LogVerboseEnabled
 
             'Status Strip Initialization

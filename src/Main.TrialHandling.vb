@@ -94,7 +94,7 @@ Partial Public Class Main
         Try
 
             ' A failed Trials.AddTrial is only logged; stats, graph and menus are still updated.
-            If Trials.AddTrial(trialindex) = False Then log.LogEvent("Trials.AddTrial failed", 3)
+            If Trials.AddTrial(trialindex) = False Then log.LogEvent("Trials.AddTrial failed", LogType.SysErr)
             Stats.AddTrial(trialindex)
             Graph.AddTrial(trialindex)
             UpdateMenuComboBoxes(TrialData(trialindex))
@@ -564,7 +564,7 @@ Partial Public Class Main
             If msgCtr = ptrctr Then
                 ErrorGetNumMessages = msgCtr
             Else
-                log.LogEvent("Error Message Number Mismatch in GetNumErrorMessages.  MsgCnt = " & msgCtr & "  PtrCnt = " & ptrctr, 3)
+                log.LogEvent("Error Message Number Mismatch in GetNumErrorMessages.  MsgCnt = " & msgCtr & "  PtrCnt = " & ptrctr, LogType.SysErr)
             End If
 
         Catch ex As Exception
@@ -688,7 +688,7 @@ Partial Public Class Main
                         ActivateTrial(trialindex)
                     Else
                         DeleteLastTrialData()
-                        log.LogEvent("Error loading file in Main.LoadCopiedFile - Filename: " & fil, 3)
+                        log.LogEvent("Error loading file in Main.LoadCopiedFile - Filename: " & fil, LogType.SysErr)
                     End If
                 Next
             End If
@@ -720,7 +720,7 @@ Partial Public Class Main
                 ActivateTrial(trialindex)
             Else
                 DeleteLastTrialData()
-                log.LogEvent("Error loading file in Main.LoadCopiedFile - Filename: " & filename, 3)
+                log.LogEvent("Error loading file in Main.LoadCopiedFile - Filename: " & filename, LogType.SysErr)
             End If
 
         Catch ex As Exception

@@ -188,7 +188,7 @@ Partial Public Class Main
             outputstr = SaveRawData(trialindex)      'Saves only the Raw Data
 
             If outputstr = "" Then
-                log.LogEvent("Generate Raw Data File returned empty", 1)
+                log.LogEvent("Generate Raw Data File returned empty", LogType.Info)
                 Exit Sub
             End If
             ' False overwrites rather than appends; WriteLine adds one trailing CrLf after the
@@ -216,7 +216,7 @@ Partial Public Class Main
             outputstr = SaveProcData(trialindex)      'Saves the Processed Data
 
             If outputstr = "" Then
-                log.LogEvent("Generate Proc Data File returned empty", 1)
+                log.LogEvent("Generate Proc Data File returned empty", LogType.Info)
                 Exit Sub
             End If
 
@@ -276,7 +276,7 @@ Partial Public Class Main
             Next i
             SaveRawData = FullEntry.ToString()
         Catch ex As Exception
-            log.LogEvent("Error in SaveRawData", 1)
+            log.LogEvent("Error in SaveRawData", LogType.Info)
             log.LogException(ex)
             Exit Function
         End Try
@@ -417,7 +417,7 @@ Partial Public Class Main
             SavePostProcData = FullEntry.ToString()
 
         Catch ex As Exception
-            log.LogEvent("Error in SavePostProcData", 1)
+            log.LogEvent("Error in SavePostProcData", LogType.Info)
             log.LogException(ex)
             Exit Function
         End Try
@@ -555,7 +555,7 @@ Partial Public Class Main
 
 
         Catch ex As Exception
-            log.LogEvent("Error in SaveProcData", 1)
+            log.LogEvent("Error in SaveProcData", LogType.Info)
             log.LogException(ex)
             Exit Function
         End Try
@@ -574,7 +574,7 @@ Partial Public Class Main
         Try
             Dim trialchanged As Boolean
             If seltrialarray Is Nothing Then
-                log.LogEvent("Error in Main.DeleteSelectedFromMemory - Selection Array is empty.", 3)
+                log.LogEvent("Error in Main.DeleteSelectedFromMemory - Selection Array is empty.", LogType.SysErr)
                 Exit Try
             End If
             ' A plain click on one real trial also makes it the active trial. The select-all and

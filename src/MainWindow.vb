@@ -563,18 +563,18 @@ Partial Public Class Main
                     logFileName = returnName
                     logText = logSeparator
                     'log this mode switch
-                    log.LogEvent(logText, 1)
-                    log.LogEvent(logText, 1)
+                    log.LogEvent(logText, LogType.Info)
+                    log.LogEvent(logText, LogType.Info)
                     logText = "Logging enabled by user"
-                    log.LogEvent(logText, 1)
+                    log.LogEvent(logText, LogType.Info)
                     logText = My.Application.Info.AssemblyName
-                    log.LogEvent(logText, 1)
+                    log.LogEvent(logText, LogType.Info)
                     logText = My.Application.Info.Copyright
-                    log.LogEvent(logText, 1)
+                    log.LogEvent(logText, LogType.Info)
                     ' Every part of the version, including build and revision, is written to the
                     ' log header.
                     logText = "Software Version - " + CStr(swVersion.Major) + "." + CStr(swVersion.Minor) + "." + CStr(swVersion.Build) + "." + CStr(swVersion.Revision)
-                    log.LogEvent(logText, 1)
+                    log.LogEvent(logText, LogType.Info)
 
                     'record to settings
                     My.Settings.logFileEnabled = True
@@ -591,7 +591,7 @@ Partial Public Class Main
                     logText = "Logging in file disabled by user"
                     ' The disable event is logged while file mode is still on, before the flag is
                     ' cleared.
-                    log.LogEvent(logText, 1)
+                    log.LogEvent(logText, LogType.Info)
                     logFileMode = False
                     'record to settings
                     My.Settings.logFileEnabled = False
@@ -611,7 +611,7 @@ Partial Public Class Main
                 'disply log window
                 Dim logText = "Error Reporting Enabled by User"
                 ' The enable event is logged before screen mode is switched on.
-                log.LogEvent(logText, 1)
+                log.LogEvent(logText, LogType.Info)
                 logScreenMode = True
                 ' The empty errors menu item and its separator are visible only while screen
                 ' logging is on.
@@ -630,7 +630,7 @@ Partial Public Class Main
                 My.Settings.logScreenEnabled = False
                 'log file mode event.
                 Dim logText = "Error Reporting Disabled by User"
-                log.LogEvent(logText, 1)
+                log.LogEvent(logText, LogType.Info)
                 'response acknowledging file logging mode change
                 MessageBox.Show("Error Reporting Disabled.", "TelteRex Logging")
             End If
@@ -647,7 +647,7 @@ Partial Public Class Main
                 'at the average user: they are not useful on the display because they would crowd the key important warnings the
                 'user should be listening too.  File Logging is recommended for log verbose options (write to log file, do not display).
                 Dim logText = "Error Reporting set to Verbose Mode by User"
-                log.LogEvent(logText, 1)
+                log.LogEvent(logText, LogType.Info)
                 logVerboseMode = True
                 'record to settings
                 My.Settings.logVerboseEnabled = True
@@ -659,7 +659,7 @@ Partial Public Class Main
                 My.Settings.logVerboseEnabled = False
                 'log file mode event.
                 Dim logText = "Error Reporting Disabled by User"
-                log.LogEvent(logText, 1)
+                log.LogEvent(logText, LogType.Info)
                 'response acknowledging file logging mode change
                 MessageBox.Show("Error Reporting Verbose Mode Disabled.", "TelteRex Logging")
             End If

@@ -1008,11 +1008,11 @@ Public Class MathClass
         ' Returns False for a missing file, a failed load, or after a logged exception.
         Try
             If Not My.Computer.FileSystem.FileExists(filename) Then
-                log.LogEvent("Error in Math.LoadPostProcTrialData. File doesn't exist.", 1)
+                log.LogEvent("Error in Math.LoadPostProcTrialData. File doesn't exist.", LogType.Info)
                 Return False
             End If
             If Not main.LoadPostProcData(trial, filename) Then
-                log.LogEvent("Error in Math.LoadPostProcTrialData. LoadPostProcData failed.", 1)
+                log.LogEvent("Error in Math.LoadPostProcTrialData. LoadPostProcData failed.", LogType.Info)
                 Return False
             End If
             Return True
@@ -1033,7 +1033,7 @@ Public Class MathClass
         Try
             outstring = main.SavePostProcData(trial)
             If outstring = "" Then
-                log.LogEvent("Generate PostProc Data File returned empty", 1)
+                log.LogEvent("Generate PostProc Data File returned empty", LogType.Info)
                 Exit Sub
             End If
 

@@ -848,7 +848,7 @@ Public Class RecordForm
             captureComplete = False
 
             If Not Main.SerialPort1.IsOpen Then
-                log.LogEvent("Error in BeginRecord. Selected Serial Port (" & Main.SerialPort1.PortName & ") not Available.", 1)
+                log.LogEvent("Error in BeginRecord. Selected Serial Port (" & Main.SerialPort1.PortName & ") not Available.", LogType.Info)
                 MessageBox.Show("Serial Port Error trying to begin recording", "Recording Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -1156,7 +1156,7 @@ Public Class RecordForm
             If msg.SendMessage(response, MsgCommandID.SetTrigger, triggerval) Then
                 Dim statusval As Integer = response.IntegerReturnValue
             Else
-                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetTrigger", 1)
+                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetTrigger", LogType.Info)
                 MessageBox.Show("Trying to Set Trigger, but Gun not responding.", "Error Communicating with Radar Gun", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' When the gun does not reply, the status label is left unchanged.
                 Exit Sub
@@ -1229,7 +1229,7 @@ Public Class RecordForm
                 '  exite return value checked here would produce error message
                 Dim returnval As Integer = response.IntegerReturnValue
             Else
-                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetSaveMode", 1)
+                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetSaveMode", LogType.Info)
             End If
             ' Runs even after a failed send, so the label always shows what the gun reports.
             UpdateSaveModeStatus()
@@ -1285,7 +1285,7 @@ Public Class RecordForm
             If msg.SendMessage(response, MsgCommandID.SetOverWrite, value) Then
                 Dim returnval As Integer = response.IntegerReturnValue
             Else
-                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetOverWriteMode", 1)
+                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.SetOverWriteMode", LogType.Info)
             End If
             UpdateOverWriteStatus()
         Catch ex As Exception
@@ -1352,7 +1352,7 @@ Cont:   Me.Cursor = Cursors.Default
                     MessageBox.Show("Trigger Status Response Error.", "Error Communicating with Radar Gun", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             Else
-                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.UpdateTriggerStatus", 1)
+                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.UpdateTriggerStatus", LogType.Info)
                 If MessageBox.Show("Trying to update Trigger status, but Gun not responding.", "Error Communicating with Radar Gun", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Cancel Then
                     Exit Function
                 End If
@@ -1390,7 +1390,7 @@ Cont:   Me.Cursor = Cursors.Default
                     MessageBox.Show("Save Status Response Error.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             Else
-                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.UpdateSaveModeStatus", 1)
+                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.UpdateSaveModeStatus", LogType.Info)
                 If MessageBox.Show("Trying to update Save Mode status, but Gun not responding.", "Error Communicating with Radar Gun", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Cancel Then
                     Exit Function
                 End If
@@ -1427,7 +1427,7 @@ Cont:   Me.Cursor = Cursors.Default
 
                 End If
             Else
-                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.UdateOverWriteStatus", 1)
+                If SysConfigModule.logVerboseMode Then log.LogEvent("Message error in Record.UdateOverWriteStatus", LogType.Info)
                 If MessageBox.Show("Trying to update Over-Write status, but Gun not responding.", "Error Communicating with Radar Gun", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Cancel Then
                     Exit Function
                 End If

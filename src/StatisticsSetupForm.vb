@@ -598,14 +598,14 @@ Public Class StatisticsSetupForm
                             threshold = .Columns.Count - 1
                             If StatCount > threshold Then
                                 Dim logstr As String = "Error i StatsListBox_SelectedIndexChanged - StatsListBox index is greater than datagridview column count."
-                                log.LogEvent(logstr, 3)
+                                log.LogEvent(logstr, LogType.SysErr)
                                 Exit For
                             End If
                         Else
                             threshold = .Rows.Count - 1
                             If StatCount > threshold Then
                                 Dim logstr As String = "Error i StatsListBox_SelectedIndexChanged - StatsListBox index is greater than datagridview row count."
-                                log.LogEvent(logstr, 3)
+                                log.LogEvent(logstr, LogType.SysErr)
                                 Exit For
                             End If
                         End If

@@ -623,7 +623,7 @@ Partial Public Class UploadForm
                 TimeRemainingLabel.Text = String.Format("{0:0} m {1:00} s", span.Hours * 60 + span.Minutes, span.Seconds)
 
             Else
-                log.LogEvent("Message error in Upload.GetMemAvailable", 1)
+                log.LogEvent("Message error in Upload.GetMemAvailable", LogType.Info)
                 If MessageBox.Show("Error in getting Memory Available.", "Upload Error", _
                              MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Cancel Then
 
@@ -636,7 +636,7 @@ Partial Public Class UploadForm
                 trialCount = trialdata.IntegerReturnValue
                 NumTrialsLabel.Text &= trialCount
             Else
-                log.LogEvent("Message error in Upload.GetNumTrials", 1)
+                log.LogEvent("Message error in Upload.GetNumTrials", LogType.Info)
                 If MessageBox.Show("Error in Getting Number of Trials.", "Upload Error", _
                              MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Cancel Then
 
@@ -677,7 +677,7 @@ Partial Public Class UploadForm
                     If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, trialnum) Then
                         trialplace = trialdata.IntegerReturnValue
                         If trialplace <> trialnum Then
-                            log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & trialnum, 1)
+                            log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & trialnum, LogType.Info)
                             If MessageBox.Show("Error when Selecting Trial " & trialnum & "." & vbCrLf & vbCrLf & _
                                                  "Return Value = " & trialplace & "." & "   Continue?", _
                                                  "Upload Refresh Error", _
@@ -687,7 +687,7 @@ Partial Public Class UploadForm
                             End If
                         End If
                     Else
-                        log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & trialnum, 1)
+                        log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & trialnum, LogType.Info)
                         If MessageBox.Show("Message Error in Selecting Trial " & trialnum & ".  Continue?", _
                                              "Upload Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -698,7 +698,7 @@ Partial Public Class UploadForm
                     If msg.SendMessage(trialdata, MsgCommandID.GetTrialLength, 0) Then
                         trialLength = trialdata.IntegerReturnValue
                     Else
-                        log.LogEvent("Message error in Upload.GetTrialLength, Trial " & trialnum, 1)
+                        log.LogEvent("Message error in Upload.GetTrialLength, Trial " & trialnum, LogType.Info)
                         If MessageBox.Show("Error in Getting Length of Trial " & trialnum & ".  Continue?", _
                                              "Upload Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -709,7 +709,7 @@ Partial Public Class UploadForm
                     If msg.SendMessage(trialdata, MsgCommandID.GetDeleteStatus, 0) Then
                         isDeleted = trialdata.IntegerReturnValue <> 0
                     Else
-                        log.LogEvent("Message error in Upload.GetDeleteStatus, Trial " & trialnum, 1)
+                        log.LogEvent("Message error in Upload.GetDeleteStatus, Trial " & trialnum, LogType.Info)
                         If MessageBox.Show("Error in Getting Delete Status of Trial " & trialnum & ".  Continue?", _
                                              "Upload Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -748,7 +748,7 @@ retFunction:
             trialdata = New MessageResponseDatum
             If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, rownum + 1) Then
                 If trialdata.IntegerReturnValue <> rownum + 1 Then
-                    log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & rownum + 1, 1)
+                    log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & rownum + 1, LogType.Info)
                     If MessageBox.Show("Return Error in Selecting Trial " & rownum + 1 & ".  Continue?", _
                                          "Upload Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -756,7 +756,7 @@ retFunction:
                     End If
                 End If
             Else
-                log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & rownum + 1, 1)
+                log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & rownum + 1, LogType.Info)
                 If MessageBox.Show("Error in Selecting Trial " & rownum + 1 & ".  Continue?", _
                                      "Upload Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -767,14 +767,14 @@ retFunction:
             With DataGridView
                 If msg.SendMessage(trialdata, MsgCommandID.SetDeleteStatus, 1) Then
                     If trialdata.IntegerReturnValue <> 1 Then
-                        log.LogEvent("Return error in Upload.DeleteTrial, Trial " & rownum + 1, 1)
+                        log.LogEvent("Return error in Upload.DeleteTrial, Trial " & rownum + 1, LogType.Info)
                         MessageBox.Show("Return Error in Deleting Trial " & rownum + 1 & ".", _
                                              "Upload Error", MessageBoxButtons.YesNo, MessageBoxIcon.Error)
                     Else
                         RowDeleteMark(rownum, True)
                     End If
                 Else
-                    log.LogEvent("Message error in Upload.DeleteTrial, Trial " & rownum + 1, 1)
+                    log.LogEvent("Message error in Upload.DeleteTrial, Trial " & rownum + 1, LogType.Info)
                     MessageBox.Show("Error in Deleting Trial " & rownum + 1 & ".", _
                                          "Upload Error", MessageBoxButtons.YesNo, MessageBoxIcon.Error)
                 End If
@@ -798,7 +798,7 @@ retFunction:
             trialdata = New MessageResponseDatum
             If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, rownum + 1) Then
                 If trialdata.IntegerReturnValue <> rownum + 1 Then
-                    log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & rownum + 1, 1)
+                    log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & rownum + 1, LogType.Info)
                     If MessageBox.Show("Return Error in Selecting Trial " & rownum + 1 & ".  Continue?", _
                                          "UnDelete Trial", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -806,7 +806,7 @@ retFunction:
                     End If
                 End If
             Else
-                log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & rownum + 1, 1)
+                log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & rownum + 1, LogType.Info)
                 If MessageBox.Show("Error in Selecting Trial " & rownum + 1 & ".  Continue?", _
                                      "UnDelete Trial", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -817,14 +817,14 @@ retFunction:
             With DataGridView
                 If msg.SendMessage(trialdata, MsgCommandID.SetDeleteStatus, 0) Then
                     If trialdata.IntegerReturnValue <> 0 Then
-                        log.LogEvent("Return error in Upload.UnDeleteTrial, Trial " & rownum + 1, 1)
+                        log.LogEvent("Return error in Upload.UnDeleteTrial, Trial " & rownum + 1, LogType.Info)
                         MessageBox.Show("Return Error in UnDeleting Trial " & rownum + 1 & ".", _
                                              "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Else
                         RowDeleteMark(rownum, False)
                     End If
                 Else
-                    log.LogEvent("Message error in Upload.UnDeleteTrial, Trial " & rownum + 1, 1)
+                    log.LogEvent("Message error in Upload.UnDeleteTrial, Trial " & rownum + 1, LogType.Info)
                     MessageBox.Show("Error in UnDeleting Trial " & rownum + 1 & ".", _
                                          "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -891,7 +891,7 @@ retFunction:
             If msg.SendMessage(trialdata, MsgCommandID.SetPack, 1) Then
                 status = trialdata.IntegerReturnValue
             Else
-                If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", 1)
+                If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", LogType.Info)
                 MessageBox.Show("Error in Packing Trial.", _
                                  "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
@@ -913,7 +913,7 @@ retFunction:
                             If msg.SendMessage(trialdata, MsgCommandID.SetPack, 0) Then
                                 status = trialdata.IntegerReturnValue
                             Else
-                                If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", 1)
+                                If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", LogType.Info)
                                 MessageBox.Show("Error in Packing Trial.", _
                                                  "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End If
@@ -922,7 +922,7 @@ retFunction:
                         If msg.SendMessage(trialdata, MsgCommandID.SetPack, 0) Then
                             status = trialdata.IntegerReturnValue
                         Else
-                            If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", 1)
+                            If logVerboseMode Then log.LogEvent("Message error in Upload.PackTrials.", LogType.Info)
                             MessageBox.Show("Error in Packing Trial.", _
                                                  "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
@@ -1038,7 +1038,7 @@ retFunction:
             If msg.SendMessage(trialdata, MsgCommandID.SaveRecordToFlash, 0) Then
                 status = trialdata.IntegerReturnValue
             Else
-                If logVerboseMode Then log.LogEvent("Message error in Upload.SaveRecordToFlash", 1)
+                If logVerboseMode Then log.LogEvent("Message error in Upload.SaveRecordToFlash", LogType.Info)
                 MessageBox.Show("Error in Saving Record to Flash", _
                                  "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
@@ -1320,7 +1320,7 @@ retFunction:
                         Return
                     End If
                 Else
-                    If logVerboseMode Then log.LogEvent("Message error in Upload.PackResponseTimer.", 1)
+                    If logVerboseMode Then log.LogEvent("Message error in Upload.PackResponseTimer.", LogType.Info)
                     MessageBox.Show("Error in Packing Response.", _
                                  "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     packResponseComplete = True
@@ -1378,7 +1378,7 @@ retFunction:
 
                 End If
             Else
-                log.LogEvent("Message error in Upload.GetUploadRate", 1)
+                log.LogEvent("Message error in Upload.GetUploadRate", LogType.Info)
             End If
             RateStatusLabel.Text = response
 
@@ -1420,7 +1420,7 @@ retFunction:
                     '###Select the trial.
                     If msg.SendMessage(trialdata, MsgCommandID.SetSelectedTrial, trialnum + 1) Then
                         If trialdata.IntegerReturnValue <> trialnum + 1 Then
-                            log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & trialnum + 1, 1)
+                            log.LogEvent("Return error in Upload.SetSelectedTrial, Trial " & trialnum + 1, LogType.Info)
                             If MessageBox.Show("Return Error in Selecting Trial " & trialnum + 1 & ".  Continue?", _
                                                  "Upload Records", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -1429,7 +1429,7 @@ retFunction:
                         End If
                     Else
 
-                        log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & trialnum + 1, 1)
+                        log.LogEvent("Message error in Upload.SetSelectedTrial, Trial " & trialnum + 1, LogType.Info)
 
                         If MessageBox.Show("Error in Selecting Trial " & trialnum + 1 & ".  Continue?", _
                                              "Upload Records", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -1445,7 +1445,7 @@ retFunction:
                         trialLength = trialdata.IntegerReturnValue
                         UploadProgressBar.Maximum = trialLength
                     Else
-                        log.LogEvent("Message error in Upload.GetTrialLength, Trial " & trialnum + 1, 1)
+                        log.LogEvent("Message error in Upload.GetTrialLength, Trial " & trialnum + 1, LogType.Info)
                         If MessageBox.Show("Error in Getting Length of Trial " & trialnum + 1 & ".  Continue?", _
                                              "Upload Records", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -1458,7 +1458,7 @@ retFunction:
                     If msg.SendMessage(trialdata, MsgCommandID.GetDeleteStatus, 0) Then
                         uploadIsDeleted = trialdata.IntegerReturnValue
                     Else
-                        log.LogEvent("Message error in Upload.GetDeleteStatus, Trial " & trialnum + 1, 1)
+                        log.LogEvent("Message error in Upload.GetDeleteStatus, Trial " & trialnum + 1, LogType.Info)
                         If MessageBox.Show("Error in Getting Delete Status of Trial " & trialnum + 1 & ".  Continue?", _
                                              "Upload Records", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
 
@@ -1496,13 +1496,13 @@ retFunction:
                                     If msg.SendMessage(trialdata, MsgCommandID.SetUpload, 0) Then
                                         If trialdata.IntegerReturnValue <> 0 Then
                                             uploadCancelError = True
-                                            log.LogEvent("Error in Upload Cancel Message response.", 1)
+                                            log.LogEvent("Error in Upload Cancel Message response.", LogType.Info)
                                             MessageBox.Show("Error in Upload Cancel response.", _
                                                  "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         End If
                                     Else
                                         uploadCancelError = True
-                                        log.LogEvent("Message error in Cancel UploadRecords.", 1)
+                                        log.LogEvent("Message error in Cancel UploadRecords.", LogType.Info)
                                         MessageBox.Show("Error in Cancel Upload.", _
                                                              "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End If
@@ -1699,12 +1699,12 @@ retFunction:
             response = New MessageResponseDatum
             If msg.SendMessage(response, MsgCommandID.SetUploadRate, rate) Then
                 If response.IntegerReturnValue <> rate Then
-                    log.LogEvent("Error in Upload.SetUploadRate response.", 1)
+                    log.LogEvent("Error in Upload.SetUploadRate response.", LogType.Info)
                     MessageBox.Show("Error in Set Upload Rate response.", "Upload Error", _
                                  MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             Else
-                log.LogEvent("Message error in Upload.SetUploadRate", 1)
+                log.LogEvent("Message error in Upload.SetUploadRate", LogType.Info)
             End If
         Catch ex As Exception
             log.LogException(ex)
