@@ -683,17 +683,16 @@ Public Class GraphTitleDialog
             With oldfont
                 Dim fontsize = .Size
                 Dim unit = .Unit
-                ' 1, 2 and 4 are the FontStyle values for Bold, Italic and Underline, so OR-ing
-                ' them gives the combined style. For example, Bold plus Underline is 5.
+                ' OR-ing the FontStyle flags gives the combined style.
                 Dim style As Integer = 0
                 If MainBoldCheckBox.Checked = True Then
-                    style = style Or 1
+                    style = style Or FontStyle.Bold
                 End If
                 If MainItalicCheckBox.Checked = True Then
-                    style = style Or 2
+                    style = style Or FontStyle.Italic
                 End If
                 If MainUnderlineCheckBox.Checked = True Then
-                    style = style Or 4
+                    style = style Or FontStyle.Underline
                 End If
                 newfont = New Font(fontfam, fontsize, CType(style, FontStyle), unit)
             End With

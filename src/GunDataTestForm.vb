@@ -49,10 +49,9 @@ Public Class GunDataTestForm
         End Try
     End Sub
 
-    Private Sub UploadForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub GunDataTestForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
-            '27 = ESC
-            If (e.KeyValue = 27) Then
+            If (e.KeyValue = Keys.Escape) Then
                 ' KeyPreview is on, so Esc reaches the form even when a child control has focus.
                 Me.DialogResult = DialogResult.Cancel
             End If

@@ -24,7 +24,7 @@ Partial Public Class SetupForm
     Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             'Check for the Escape key
-            If e.KeyValue = 27 Then
+            If e.KeyValue = Keys.Escape Then
                 If CheckSetupChanged() Then
                     ' If the user picks Cancel in this box, DialogResult is not set and the dialog
                     ' stays open with its edits.

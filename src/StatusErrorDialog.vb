@@ -13,9 +13,8 @@ Public Class StatusErrorDialog
     ByVal e As System.Windows.Forms.KeyEventArgs) _
     Handles Me.KeyDown
         Try
-            ' Key value 27 is Escape; KeyPreview lets the form catch it before the focused button
-            ' does.
-            If e.KeyValue = 27 Then
+            ' KeyPreview lets the form catch Escape before the focused button does.
+            If e.KeyValue = Keys.Escape Then
                 CloseButton.PerformClick()
             End If
         Catch ex As Exception
