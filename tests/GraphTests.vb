@@ -1,4 +1,4 @@
-' J24-J28: the graph window, its settings menu, the titles dialog, graph settings files, read
+' The graph window, its settings menu, the titles dialog, graph settings files, read
 ' coordinates and export.
 Imports Gigasoft.ProEssentials
 Imports Gigasoft.ProEssentials.Enums
@@ -35,7 +35,7 @@ Public Class GraphTests
         Assert.True(whole, String.Join(" > ", itemPath) & " left the chart undrawn")
     End Sub
 
-    ''' <summary>J24: each graph type plots the trials' matching arrays, padded to the longest trial.</summary>
+    ''' <summary>Each graph type plots the trials' matching arrays, padded to the longest trial.</summary>
     <Fact>
     Public Sub GraphTypesPlotTheTrials()
         LoadRun("t1", 30, 1)
@@ -61,7 +61,7 @@ Public Class GraphTests
         Assert.Equal("t2", g.PeAnnotation.Table.Text(1, 1))
     End Sub
 
-    ''' <summary>J24: the popup settings items set the chart and the saved config.</summary>
+    ''' <summary>The popup settings items set the chart and the saved config.</summary>
     <Fact>
     Public Sub PopupMenuSetsTheGraphAndConfig()
         LoadRun("t1", 30, 1)
@@ -108,7 +108,7 @@ Public Class GraphTests
         Assert.Equal(1, g.PeAnnotation.Table.Rows)
     End Sub
 
-    ''' <summary>J24: the popup items that open other windows: read coordinates, titles, edit trial.</summary>
+    ''' <summary>The popup items that open other windows: read coordinates, titles, edit trial.</summary>
     <Fact>
     Public Sub PopupMenuOpensReadCoordinatesTitlesAndEdit()
         LoadRun("t1", 30, 1)
@@ -128,7 +128,7 @@ Public Class GraphTests
         Assert.Equal({"Edit Trial"}, answered)
     End Sub
 
-    ''' <summary>J24: a zoom box with Alt held averages each trial over it; a plain zoom only zooms.</summary>
+    ''' <summary>A zoom box with Alt held averages each trial over it; a plain zoom only zooms.</summary>
     <Fact>
     Public Sub AltZoomAveragesTrialsIntoAverageForm()
         LoadRun("t1", 40, 1)
@@ -159,7 +159,7 @@ Public Class GraphTests
         avg.Close()
     End Sub
 
-    ''' <summary>J24: the legend table keeps its place, as fractions of the graph rectangle, through a resize.</summary>
+    ''' <summary>The legend table keeps its place, as fractions of the graph rectangle, through a resize.</summary>
     <Fact>
     Public Sub LegendTableKeepsItsPlaceThroughResize()
         LoadRun("t1", 30, 1)
@@ -172,7 +172,7 @@ Public Class GraphTests
         Assert.InRange(r.Bottom - fy * r.Bottom - g.PeAnnotation.Table.Y, -1, 1)
     End Sub
 
-    ''' <summary>J25: titles, sizes, styles and colours show on the graph at once; Cancel puts them back.</summary>
+    ''' <summary>Titles, sizes, styles and colours show on the graph at once; Cancel puts them back.</summary>
     <Fact>
     Public Sub TitlesDialogAppliesLiveAndCancelRestores()
         Dim g = m.Graph.Graph, live As New List(Of Object)
@@ -207,7 +207,7 @@ Public Class GraphTests
         Assert.Equal(title, m.GrphConfig.graphCurrentMainTitle)
     End Sub
 
-    ''' <summary>J26: settings saved to a .gcf and loaded back, user defaults, reset, and the exit prompt.</summary>
+    ''' <summary>Settings saved to a .gcf and loaded back, user defaults, reset, and the exit prompt.</summary>
     <Fact>
     Public Sub GraphSettingsFilesResetAndExitPrompt()
         Dim userDefault = Path.Combine(TelteRex.SysConfigModule.userAppDataPath, TelteRex.SysConfigModule.configGraphDefaultFileName)
@@ -246,7 +246,7 @@ Public Class GraphTests
         Assert.Contains("<graphCurrentLineThickness>6<", File.ReadAllText(userDefault))
     End Sub
 
-    ''' <summary>J27: the read coordinates window shows the trial, axis names and values under the cursor.</summary>
+    ''' <summary>The read coordinates window shows the trial, axis names and values under the cursor.</summary>
     <Fact>
     Public Sub ReadCoordinatesShowsThePointUnderTheCursor()
         LoadRun("t1", 30, 1)
@@ -264,7 +264,7 @@ Public Class GraphTests
         Assert.Equal(0, CInt(g.PeUserInterface.Cursor.Mode))
     End Sub
 
-    ''' <summary>J28: Graph > Export Graph writes the chart as an image file.</summary>
+    ''' <summary>Graph > Export Graph writes the chart as an image file.</summary>
     <Fact>
     Public Sub ExportGraphWritesAnImage()
         LoadRun("t1", 30, 1)

@@ -1,4 +1,4 @@
-' J13-J18: the radar gun jobs, run from the program's own windows against the gun stand-in that
+' The radar gun jobs, run from the program's own windows against the gun stand-in that
 ' tests/run.sh starts on a pty (GUN_PORT, GUN_DIR; it stores three copies of trace1.txt).
 
 Public Class GunTests
@@ -10,7 +10,7 @@ Public Class GunTests
         Where(Function(l) l.Trim() <> "").Select(Function(l) CSng(Val(l))).ToArray()
 
     <Fact>
-    Public Sub J13_TriggerModeRecordSavesProcessedTrial()
+    Public Sub TriggerModeRecordSavesProcessedTrial()
         Dim rf As TelteRex.RecordForm = Nothing
         Dim rows = 0, points = 0, dial = 0.0F
         Steps((Function() Shown(rf) AndAlso rf.RecordStatusLabel.Text.StartsWith("Press trigger"), Sub() Pull()),
@@ -31,7 +31,7 @@ Public Class GunTests
     End Sub
 
     <Fact>
-    Public Sub J13_GunControlsInRecordWindowSetAndReadGun()
+    Public Sub GunControlsInRecordWindowSetAndReadGun()
         afterClose = AddressOf RestartGun
         Dim rf As TelteRex.RecordForm = Nothing
         Dim seen As New List(Of String)
@@ -62,7 +62,7 @@ Public Class GunTests
     End Sub
 
     <Fact>
-    Public Sub J14_KeyboardModeRecordsBetweenKeys()
+    Public Sub KeyboardModeRecordsBetweenKeys()
         Dim rf As TelteRex.RecordForm = Nothing
         Dim rows = 0
         Steps((Function() Shown(rf) AndAlso rf.RecordStatusLabel.Text = "Warning: No Data Present", Sub() Pull()),
@@ -82,7 +82,7 @@ Public Class GunTests
 
     ' Upload, Delete and UnDelete through the grid's Selected Trials submenu; opening it acts on nothing.
     <Fact>
-    Public Sub J15_UploadListsUploadsDeletesAndPacks()
+    Public Sub UploadListsUploadsDeletesAndPacks()
         afterClose = AddressOf RestartGun
         Dim seen As New List(Of String)
         Dim uf As TelteRex.UploadForm = Nothing
@@ -124,7 +124,7 @@ Public Class GunTests
     End Sub
 
     <Fact>
-    Public Sub J16_GunInfoShowsProductMemoryAndVersion()
+    Public Sub GunInfoShowsProductMemoryAndVersion()
         Dim ag As TelteRex.AboutGunForm = Nothing
         Dim info = ""
         Steps((Function() Shown(ag) AndAlso ag.SwVersionLabel.Text <> "",
@@ -137,7 +137,7 @@ Public Class GunTests
     End Sub
 
     <Fact>
-    Public Sub J17_SearchFindsGunOnConfiguredPort()
+    Public Sub SearchFindsGunOnConfiguredPort()
         Dim setup = m.Setup
         Dim gs As TelteRex.GunAutoSearchForm = Nothing
         Dim found = ""
@@ -154,7 +154,7 @@ Public Class GunTests
     End Sub
 
     <Fact>
-    Public Sub J18_DataTestShowsGunSpeeds()
+    Public Sub DataTestShowsGunSpeeds()
         Dim setup = m.Setup, dt As TelteRex.GunDataTestForm = Nothing
         Dim items As String() = Nothing
         Steps((Function() setup.Visible, Sub() setup.TestGunDataButton.PerformClick()),
@@ -172,8 +172,9 @@ Public Class GunTests
         Assert.All(items, Sub(x) Assert.Contains(CSng(x), trace))
     End Sub
 
-    ' J13/J15 with the configured port missing: the record window names that port and records
-    ' nothing; the upload window warns once and closes, and nothing polls the closed port after.
+    ' Record and upload with the configured port missing: the record window names that port and
+    ' records nothing; the upload window warns once and closes, and nothing polls the closed port
+    ' after.
     <Fact>
     Public Sub MissingPortOnlyWarnsInRecordAndUpload()
         Dim rf As TelteRex.RecordForm = Nothing

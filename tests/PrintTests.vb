@@ -1,4 +1,4 @@
-' J29: printing through the program's menus to the CUPS-PDF printer; the tests read back the PDFs.
+' Printing through the program's menus to the CUPS-PDF printer; the tests read back the PDFs.
 Imports System.Text.RegularExpressions
 
 Public Class PrintTests

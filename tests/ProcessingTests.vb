@@ -1,4 +1,4 @@
-' J9, J10, J11: editing a trial in graph and table mode, and the processing rules of MathClass.
+' Editing a trial in graph and table mode, and the processing rules of MathClass.
 
 Public Class ProcessingTests
     Inherits ProgramTest
@@ -30,7 +30,7 @@ Public Class ProcessingTests
         Assert.False(CBool(m.Trials.DataGridView.Rows(idx).Cells(4).Value))
     End Sub
 
-    ' J9: the graph editor from the toolbar. Filter None and Start Over show the raw bump, the data
+    ' The graph editor from the toolbar. Filter None and Start Over show the raw bump, the data
     ' type restarts processing, a point-mode box excludes the bump, a click includes one point,
     ' a new filter and Process smooth it; OK stores the edit in the trial. An Alt-drag box
     ' exclusion is then dropped by Cancel.
@@ -88,7 +88,7 @@ Public Class ProcessingTests
         Assert.True(m.TrialData(idx).inclPoint(212))
     End Sub
 
-    ' J10: the table editor from the toolbar, on the trial with filter None: clicks in the Included
+    ' The table editor from the toolbar, on the trial with filter None: clicks in the Included
     ' column exclude the bump and include one sample again; OK stores, Cancel does not.
     <Fact>
     Public Sub TableEditOkStoresEditsCancelDoesNot()
@@ -119,7 +119,7 @@ Public Class ProcessingTests
         Assert.True(m.TrialData(idx).inclPoint(212))
     End Sub
 
-    ' J11: a run at 10 mph/s measured in kph, with a dropout to zero and a spike, comes out in mph
+    ' A run at 10 mph/s measured in kph, with a dropout to zero and a spike, comes out in mph
     ' from the inserted start at zero speed: v = a t, accel a in g, distance a t^2 / 2 in feet.
     <Fact>
     Public Sub ProcessedRunFollowsPhysics()

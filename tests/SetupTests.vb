@@ -1,4 +1,4 @@
-' J19, J20, J21: the Setup dialog, setup files (.cfg) and the data-processing profile (.dpp).
+' The Setup dialog, setup files (.cfg) and the data-processing profile (.dpp).
 Imports System.Xml.Serialization
 
 Public Class SetupTests
@@ -20,7 +20,7 @@ Public Class SetupTests
         Near(10 * m.TrialData(idx).procTimeLine(150), m.TrialData(idx).procData(150), 0.01, "speed")
     End Sub
 
-    ' J19: the Setup dialog opens on the page of each entry point. Apply with every setting changed
+    ' The Setup dialog opens on the page of each entry point. Apply with every setting changed
     ' stores them and converts the loaded trial and the statistics to the new display units; OK
     ' with only the radar units changed stores them, OK with new display units converts again;
     ' Cancel stores nothing.
@@ -99,7 +99,7 @@ Public Class SetupTests
         filterAndUnits(7, 0, False)
     End Sub
 
-    ' J19, J20: a setup whose display units differ, loaded from a file, from the factory defaults
+    ' A setup whose display units differ, loaded from a file, from the factory defaults
     ' or saved from the Setup dialog before OK, puts the loaded trial, the statistics and the
     ' graph axis in its units, and a trial opened afterwards agrees.
     <Fact>
@@ -133,7 +133,7 @@ Public Class SetupTests
         Near(96.5606, tr.procData(1), 0.001, "kph after save and OK")
     End Sub
 
-    ' J20: File > Configuration SetUp: Save User Defaults straight after the start, a .cfg saved
+    ' File > Configuration SetUp: Save User Defaults straight after the start, a .cfg saved
     ' and loaded (the paths below the file dialogs), Factory Defaults (menu and Setup dialog), Load
     ' User Defaults and the exit prompt that saves the default setup; a run processes after each.
     <Fact>
@@ -178,7 +178,7 @@ Public Class SetupTests
         ProcessesRun()
     End Sub
 
-    ' J21: the profile dialog from the Setup dialog's profile button (its group box is hidden in
+    ' The profile dialog from the Setup dialog's profile button (its group box is hidden in
     ' the designer, so the click is raised on the button). Dropout processing turned off and saved
     ' to a .dpp (the path below the save dialog) leaves a dropout in the run; Factory puts it back
     ' on; the saved .dpp loaded again is shown and used.

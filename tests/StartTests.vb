@@ -1,4 +1,4 @@
-' J1: the program starts as My.Application starts it and exits cleanly.
+' The program starts as My.Application starts it and exits cleanly.
 Imports System.Text.RegularExpressions
 
 Public Class StartTests
@@ -24,9 +24,10 @@ Public Class StartTests
         Assert.Equal(Screen.PrimaryScreen.WorkingArea.Location, m.Location)
     End Sub
 
-    ' J1 and J30 as a user runs them, the program in a process of its own with a new user folder:
-    ' the second start lays out the Trials window as the first did; after View > Arrange Windows >
-    ' Tile Horizontal and User Default > Save as User Default the next start lays it out as saved.
+    ' Start and window arrangement as a user runs them, the program in a process of its own with a
+    ' new user folder: the second start lays out the Trials window as the first did; after View >
+    ' Arrange Windows > Tile Horizontal and User Default > Save as User Default the next start lays
+    ' it out as saved.
     <Fact>
     Public Sub NextStartKeepsTheWindowArrangement()
         Dim home = TempDir()

@@ -1,4 +1,4 @@
-' J22, J23: the statistics window, statistics setup and stat lists.
+' The statistics window, statistics setup and stat lists.
 Public Class StatisticsTests
     Inherits ProgramTest
 
@@ -33,7 +33,7 @@ Public Class StatisticsTests
         Return Math.Sqrt(feet / K)
     End Function
 
-    ' J22: Statistics > Show gives the factory US stats of a 10 mph/s run (0-60 mph in 6 s, 60 ft
+    ' Statistics > Show gives the factory US stats of a 10 mph/s run (0-60 mph in 6 s, 60 ft
     ' in sqrt(60 / 7.33) s ...) and of a 5 mph/s run that never reaches 100 mph; Transpose shows
     ' them by column; a click on a trial's row, or column when transposed, selects that trial.
     <Fact>
@@ -57,7 +57,7 @@ Public Class StatisticsTests
         Assert.True(m.IsThisTrialSelected(slow) And Not m.IsThisTrialSelected(fast))
     End Sub
 
-    ' J23: Statistics > Setup: a 0-30 mph time stat added, then replaced by 0-50 mph and, with
+    ' Statistics > Setup: a 0-30 mph time stat added, then replaced by 0-50 mph and, with
     ' nothing selected, added again; that one and the 0-100 mph stat deleted, a 1 ft rollout and
     ' the rows layout; the list saved and, after Restore Factory, loaded back (the paths below the
     ' file dialogs). The exit prompt saves it as the user default, which the next start shows,

@@ -1,4 +1,4 @@
-' J2, J3, J4, J5, J12: trial files on disk (.rad with its .rda) opened, saved, closed, copied,
+' Trial files on disk (.rad with its .rda) opened, saved, closed, copied,
 ' deleted and converted as the user does it, and the file format rules they rest on.
 Imports System.Globalization
 Imports TelteRex.SysConfigModule
@@ -44,7 +44,7 @@ Public Class TrialFileTests
         Assert.False(m.TrialData(0).inUse)
     End Sub
 
-    ' J3: Ctrl+S saves the selected trials with the save dialog. Numbers are written in the saving
+    ' Ctrl+S saves the selected trials with the save dialog. Numbers are written in the saving
     ' culture and named in line 1, so the files load back the same under another culture; the
     ' date is written invariant.
     <Fact>

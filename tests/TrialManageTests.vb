@@ -1,4 +1,4 @@
-' J6, J7, J8: trials in memory selected, plotted, deleted, cut and pasted, averaged and commented
+' Trials in memory selected, plotted, deleted, cut and pasted, averaged and commented
 ' as the user does it, and the selection rules they rest on.
 Imports TelteRex.SysConfigModule
 

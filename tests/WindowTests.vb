@@ -1,10 +1,10 @@
-' J30-J32: window arrangement, logging and the error log, help and about.
+' Window arrangement, logging and the error log, help and about.
 Imports TelteRex.SysConfigModule
 
 Public Class WindowTests
     Inherits ProgramTest
 
-    ''' <summary>J30: View toggles, ATS default, tiles, cascade, minimize, toolbar, and the user layout kept across runs.</summary>
+    ''' <summary>View toggles, ATS default, tiles, cascade, minimize, toolbar, and the user layout kept across runs.</summary>
     <Fact>
     Public Sub ViewMenuArrangesWindowsAndKeepsTheUserLayout()
         afterClose = Sub() TelteRex.My.MySettings.Default.Reset()
@@ -48,7 +48,7 @@ Public Class WindowTests
         Assert.True(m.RalsatoToolStrip.Visible)
     End Sub
 
-    ''' <summary>J31: Alt+L then Alt+R, Alt+I, Alt+F switch screen, verbose and file logging; the error dialog walks and clears the errors.</summary>
+    ''' <summary>Alt+L then Alt+R, Alt+I, Alt+F switch screen, verbose and file logging; the error dialog walks and clears the errors.</summary>
     <Fact>
     Public Sub LogKeysSwitchLoggingAndErrorDialogWalksErrors()
         Dim logFile = userAppDataPath & "graphwin-test.log"
@@ -106,7 +106,7 @@ Public Class WindowTests
         Assert.Contains("Logging in file disabled by user", File.ReadAllText(logFile))
     End Sub
 
-    ''' <summary>J31: Alt+L then Alt+T writes the active trial as XML.</summary>
+    ''' <summary>Alt+L then Alt+T writes the active trial as XML.</summary>
     <Fact>
     Public Sub AltTWritesTheActiveTrialAsXml()
         LoadRad(WriteRad("t1", New Single(29) {}))
@@ -121,7 +121,7 @@ Public Class WindowTests
     End Sub
 
     ''' <summary>
-    ''' J32: Help Contents and Ctrl+H hand the help file shipped beside the program to the help viewer
+    ''' Help Contents and Ctrl+H hand the help file shipped beside the program to the help viewer
     ''' (MONO_HELP_VIEWER); it holds a page for every topic the code names, and the user's guide ships
     ''' beside it. About shows the program and its version.
     ''' </summary>
