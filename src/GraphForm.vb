@@ -248,7 +248,7 @@ Public Class GraphForm
             Graph.PeUserInterface.Dialog.Subsets = False
             Graph.PeUserInterface.Dialog.Style = False
 
-            'Milestone 1: Initialize the menu options and settings
+            'Initialize the menu options and settings
 
             'Edit Trial
             Graph.PeUserInterface.Menu.CustomMenuText(gmenu.editTrialMenuIndex) = gmenu.editTrialMenuText
@@ -443,7 +443,7 @@ Public Class GraphForm
             grphRect = Graph.PeFunction.GetRectGraph
             graphLegendLineSizeRatio = 0.032
 
-            'Milestone 3:  Legend Font Size information
+            'Legend Font Size information
 
             'Set the size of the font used in the legend. 
             graphLegendLineSize = ((grphRect.Bottom - grphRect.Top) * graphLegendLineSizeRatio)
@@ -753,7 +753,7 @@ Public Class GraphForm
             Dim i As Int32                                          'Temp variable to create data sets
             Dim originalPoints As Int32                             'Container for the original data points value
 
-            'Milestone 4: Create the Subset index, trace the current Subset index number
+            'Create the Subset index, trace the current Subset index number
             If trialindex <> 0 Then
                 Graph.PeData.Subsets += 1
             Else
@@ -778,10 +778,10 @@ Public Class GraphForm
             Graph.PeFunction.Reinitialize()
             rectGraph = Graph.PeFunction.GetRectGraph           'We will need to get the graphing rectangle here, since we are utilizing the graphing control and resizing it
 
-            'Milestone 5: Re-Initialize the data array and default settings
+            'Re-Initialize the data array and default settings
             originalPoints = Graph.PeData.Points
 
-            'Milestone 6:  Add error handling for when a subset of data has a different number of points for some reason
+            'Error handling for when a subset of data has a different number of points for some reason
             'It neccessary to obtain if the incoming data coordinate array is larger than the exsiting array
             If Graph.PeData.Points < mainForm.TrialData(trialindex).procData.Length Then
                 Graph.PeData.Points = mainForm.TrialData(trialindex).procData.Length
@@ -828,7 +828,7 @@ Public Class GraphForm
                 tempYcoord(i) = SysConfigModule.graphNullData
             Next
 
-            'Milestone 7 - Create the new dataset
+            'Create the new dataset
             'The optimized data interface is used to load the data, which is faster than setting each point.
             startDataPointindex = trialindex * Graph.PeData.Points
             ' Each trial owns one block of PeData.Points slots in the flat buffer, starting at
@@ -893,10 +893,10 @@ Public Class GraphForm
 
             End If
 
-            'Milestone 8:  Verify and initialize datasubset data or properties
+            'Verify and initialize datasubset data or properties
             AddSubsetInfo(trialindex)
 
-            'Milestone 9: Position the Table Annotation
+            'Position the Table Annotation
             Graph.PeAnnotation.Table.Y -= graphLegendLineSize
             ' After the row for the new trial is added, the table moves up one line so its bottom
             ' edge stays where it was. It is clamped so its top stays inside the graph.
@@ -950,7 +950,7 @@ Public Class GraphForm
                 Graph.PePlot.Methods(trialindex) = CType(0, SGraphPlottingMethods)
             End If
 
-            'Milestone 9: Improve visual distinction between graph trials
+            'Visual distinction between graph trials
             'Initialize the subset colors on the graph
             Select Case trialindex Mod 9
                 ' Colours repeat every 9 trials and point types every 4. Trial 10 gets colour 1
@@ -975,7 +975,7 @@ Public Class GraphForm
                     Graph.PeColor.SubsetColors(trialindex) = SysConfigModule.graphSubsetColor8
             End Select
 
-            'Milestone 11: Further improve visual distinction between Trials by select alternating point types
+            'Further visual distinction between Trials by alternating point types
             Select Case trialindex Mod 4
                 Case 0
                     Graph.PePlot.SubsetPointTypes(trialindex) = SysConfigModule.graphSubsetPointType0
@@ -1122,7 +1122,7 @@ Public Class GraphForm
                     Graph.PeUserInterface.Menu.ShowLegend = MenuControl.Hide
                     Graph.PeUserInterface.Menu.LegendLocation = MenuControl.Hide
 
-                    'Milestone 10: The graph legend has become a Non-modal dialog box
+                    'The graph legend is a Non-modal dialog box
                     BuildGraphLegendForm()
                 Case 0 'Legend is set to none
 
@@ -1139,7 +1139,7 @@ Public Class GraphForm
 
     End Sub
     ''' <summary>
-    ''' Close the Graph Legend window if it exists (Milestone 10).
+    ''' Close the Graph Legend window if it exists.
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub CloseGraphLegendForm()
@@ -1659,7 +1659,7 @@ Public Class GraphForm
             'Reset the axis units based on the current graph specifications
             SetAxisLabels()
 
-            'Milestone 3: Establishes the baseline for the number of Subsets being recreated in the graph 
+            'Establishes the baseline for the number of Subsets being recreated in the graph 
             'Establish the current total number of trials being loaded
             intTotalTrials = 0
             For i = 0 To mainForm.TrialData.Length - 1
@@ -1670,7 +1670,7 @@ Public Class GraphForm
 
             Graph.PeData.Subsets = intTotalTrials
 
-            'Milestone 4: Then, establish the total points for all the trials, crucially, the points for the largest trial object or subset
+            'Then, establish the total points for all the trials, crucially, the points for the largest trial object or subset
             maxTotalPoints = 0
             ' The point count is the longest timeline among all entries of TrialData, not only
             ' those in use, so every subset block is long enough for any trial.
@@ -1734,7 +1734,7 @@ Public Class GraphForm
                 Api.PEvsetEx(Graph.PeSpecial.HObject, 2135, startindex, endindex, tempXcoord, 0)
                 Api.PEvsetEx(Graph.PeSpecial.HObject, 2140, startindex, endindex, tempYcoord, 0)
 
-                'Milestone 8:  Verify and initialize datasubset data or properties
+                'Verify and initialize datasubset data or properties
                 AddSubsetInfo(y)
 
             Next
@@ -1825,7 +1825,7 @@ Public Class GraphForm
         Dim f, SetToIndex As Int32   'Two temporary values to toggle whether to include all trials or just a specific trial for the selection.
 
         Try
-            'Milestone 12: Fix issues switching between selecting and unselecting trials
+            'Handles switching between selecting and unselecting trials
             If trialindex <> 9999 Then
                 f = trialindex
                 SetToIndex = trialindex                     'Sets visibility of a specific subset in the graph
@@ -1835,7 +1835,7 @@ Public Class GraphForm
 
             End If
 
-            'Milestone 11: Set the plotting methods FIRST and then the point types. (This is important)
+            'Set the plotting methods FIRST and then the point types. (This is important)
             With Graph
                 For i = f To SetToIndex
                     ' Mark type 1 turns on symbols and gives legend symbols the even point types 2
@@ -2123,7 +2123,7 @@ Public Class GraphForm
 
     Private Sub GraphForm_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
 
-        'Milestone 3:  Resizing Legend Forms
+        'Resizing Legend Forms
         'If the current window is minimized OR this is the initialize resize instance, then don't do the below code but return the boolean flag back to false
         Try
             ' The first resize event and any resize to minimized leave the legend in place. Either
@@ -2185,7 +2185,7 @@ Public Class GraphForm
             Dim grphRect As Rectangle = Graph.PeFunction.GetRectGraph
 
 
-            'Milestone 3:  Legend Table Information
+            'Legend Table Information
 
             'After resizing the form, parse the table legend positional ratio and realign the legend table.
 
