@@ -55,7 +55,7 @@ Public Class FilterConfigForm
 
     End Sub
 
-    Private Sub FilterProfileForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FilterConfigForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             LoadProfile()
             PopulateProfileFormData()

@@ -8,7 +8,7 @@ Public Class GraphAverageForm
         Me.avgdata = avgdata
         InitializeComponent()
     End Sub
-    Private Sub AverageValuesForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub GraphAverageForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.TopMost = True
             ' Exceptions are swallowed here, so a failure can leave the designer placeholders

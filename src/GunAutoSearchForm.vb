@@ -62,7 +62,7 @@ Public Class GunAutoSearchForm
         End Try
     End Sub
 
-    Private Sub GunDataTestForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub GunAutoSearchForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' Whatever port the search left open is closed here, including the one a gun was found
             ' on.
@@ -73,7 +73,7 @@ Public Class GunAutoSearchForm
         End Try
     End Sub
 
-    Private Sub UploadForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub GunAutoSearchForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             ' KeyPreview is set, so Escape reaches this handler even when a child control has
             ' focus.

@@ -194,7 +194,7 @@ Public Class StatisticsSetupForm
         End Try
     End Sub
 
-    Private Sub OKButton_Click(sender As Object, e As EventArgs) Handles CloseButton1.Click
+    Private Sub CloseButton1_Click(sender As Object, e As EventArgs) Handles CloseButton1.Click
         Try
             ' Refreshes the statistics view with the final settings before the dialog closes.
             Stats.UpdateStats()
@@ -498,7 +498,7 @@ Public Class StatisticsSetupForm
         End Try
     End Sub
 
-    Private Sub UpdateRolloutButton_Click(sender As Object, e As EventArgs) Handles ReCalcStatsButton.Click
+    Private Sub ReCalcStatsButton_Click(sender As Object, e As EventArgs) Handles ReCalcStatsButton.Click
         Try
             Cursor = Cursors.WaitCursor
             UpdateRollout()
