@@ -240,13 +240,13 @@ Partial Public Class Main
             'trials running along left side, full height less errors less tool strip?
             Trials.Width = CInt(MainWidth * trlWidthRatio)
             Trials.Height = CInt(MainHeight * trlHeightRatio)
-            Dim p As New Point(CInt(0), CInt(0))
+            Dim p As New Point(0, 0)
             Trials.Location = p
 
             'Need to set graphs their default size and and location for packed layout on the right.
             Graph.Width = MainWidth - Trials.Width
             Graph.Height = Trials.Height
-            p = New Point(CInt(0 + Trials.Width + 1), CInt(0))
+            p = New Point(0 + Trials.Width + 1, 0)
             Graph.Location = p
 
             'Need to set stats their default size and and location for maximised layout.
@@ -254,7 +254,7 @@ Partial Public Class Main
             ' The stats height is the remainder of MainHeight, so the stats window and the trials
             ' row together fill the full height, with a one pixel offset between them.
             Stats.Height = CInt(MainHeight - Trials.Height)
-            p = New Point(CInt(0), CInt(0 + Trials.Height + 1))
+            p = New Point(0, 0 + Trials.Height + 1)
             Stats.Location = p
 
             'resume layout on forms

@@ -204,7 +204,7 @@ Public Class StatisticsForm
             ' An empty file name marks a list not read from a file.
             StatsList.ListFileName = ""
             StatsList.ListTextName = statsFactoryDefaultStatListTextName
-            StatsList.ListFormatColumns = CBool(True)
+            StatsList.ListFormatColumns = True
             DataGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             StatsList.ListRolloutMode = defaultStatListRolloutMode
             StatsList.ListRolloutDistance = defaultStatListRolloutDistance
@@ -223,7 +223,7 @@ Public Class StatisticsForm
                     ReDim StatsList.StatMeasUnits(defaultUSStatNames.Length - 1)
                     ReDim StatsList.StatValue(defaultUSStatNames.Length - 1)
                     For i = 0 To defaultUSStatNames.Length - 1
-                        StatsList.StatSelected(i) = CBool(True)
+                        StatsList.StatSelected(i) = True
                         StatsList.StatName(i) = defaultUSStatNames(i)
                         StatsList.StatHeader1Text(i) = defaultUSStatHeader1Text(i)
                         StatsList.StatHeader2Text(i) = defaultUSStatHeader2Text(i)
@@ -249,7 +249,7 @@ Public Class StatisticsForm
                     ReDim StatsList.StatMeasUnits(defaultMetricStatNames.Length - 1)
                     ReDim StatsList.StatValue(defaultMetricStatNames.Length - 1)
                     For i = 0 To defaultMetricStatNames.Length - 1
-                        StatsList.StatSelected(i) = CBool(True)
+                        StatsList.StatSelected(i) = True
                         StatsList.StatName(i) = defaultMetricStatNames(i)
                         StatsList.StatHeader1Text(i) = defaultMetricStatHeader1Text(i)
                         StatsList.StatHeader2Text(i) = defaultMetricStatHeader2Text(i)
@@ -277,7 +277,7 @@ Public Class StatisticsForm
     ''' </summary>
     Friend Function LoadStatisticsList(Optional filename As String = Nothing) As Boolean
 
-        LoadStatisticsList = CBool(False)
+        LoadStatisticsList = False
         Try
 
             'Open Statistics List 
@@ -290,7 +290,7 @@ Public Class StatisticsForm
                 If OpenFileDialog1.ShowDialog = DialogResult.OK Then
                     fileToUse = OpenFileDialog1.FileName
                 Else
-                    LoadStatisticsList = CBool(False)
+                    LoadStatisticsList = False
                     Exit Function
                 End If
             Else
@@ -300,7 +300,7 @@ Public Class StatisticsForm
             ' Set before reading; each failure path below sets it back to False. XmlSerializer
             ' reports malformed or mismatched XML as InvalidOperationException. Other errors, such
             ' as access denied, reach the outer handler and also return False.
-            LoadStatisticsList = CBool(True)
+            LoadStatisticsList = True
             Try
                 Dim fs As New System.IO.FileStream(fileToUse, System.IO.FileMode.Open)
                 Dim reader As New System.Xml.Serialization.XmlSerializer(GetType(StatsListDatum))
@@ -308,17 +308,17 @@ Public Class StatisticsForm
                 fs.Close()
             Catch ex As System.IO.FileNotFoundException
                 log.LogException(ex)
-                LoadStatisticsList = CBool(False)
+                LoadStatisticsList = False
             Catch ex As System.NullReferenceException
                 log.LogException(ex)
-                LoadStatisticsList = CBool(False)
+                LoadStatisticsList = False
             Catch ex As System.InvalidOperationException
                 log.LogException(ex)
-                LoadStatisticsList = CBool(False)
+                LoadStatisticsList = False
             End Try
         Catch ex As Exception
             log.LogException(ex)
-            LoadStatisticsList = CBool(False)
+            LoadStatisticsList = False
         End Try
 
     End Function
@@ -429,10 +429,10 @@ Public Class StatisticsForm
     Friend Function AddTrial(trialindex As Integer) As Boolean
         Try
             UpdateStats()
-            Return CBool(True)
+            Return True
         Catch ex As Exception
             log.LogException(ex)
-            Return CBool(False)
+            Return False
         End Try
     End Function
 
@@ -469,7 +469,7 @@ Public Class StatisticsForm
                         ' Without this, a stored 1 would become 3 for the first trial and 9 for
                         ' the second.
                         rolloutdistance = StatsList.ListRolloutDistance
-                        validratesearch = CBool(False)
+                        validratesearch = False
                         ' The stored distance is scaled by 3 only for this pairing of display
                         ' units and rollout units; all other pairings use it as stored.
                         If main.Config.DisplayUnitsIndex = 1 And StatsList.ListRolloutUnitsIndex = 1 Then rolloutdistance *= 3
@@ -478,14 +478,14 @@ Public Class StatisticsForm
                         ' stays False.
                         rolloutend = FindRolloutTime(i, rolloutdistance)
                         If rolloutend <> 9999 Then
-                            validratesearch = CBool(True)
+                            validratesearch = True
                         Else
                             MessageBox.Show("Specified rollout distance not found in Trial " & i + 1 & ".", "Statistics Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                     Else
                         ' With rollout off both offsets are zero, so start and end points are used
                         ' as entered.
-                        validratesearch = CBool(True)
+                        validratesearch = True
                         rolloutend = 0
                         rolloutdistance = 0
                     End If
@@ -1024,13 +1024,13 @@ NextStat:
     Private Function FindValueIncreasing(ByRef array1() As Single, ByRef array2() As Single, compareval As Single, startidx As Integer,
         ByRef resp As FindValueResponseDatum) As Boolean
 
-        FindValueIncreasing = CBool(False)
+        FindValueIncreasing = False
 
         Dim responseindex As Integer
         Dim datapoint2 As Single = 0
-        Dim match2 As Boolean = CBool(False)
+        Dim match2 As Boolean = False
 
-        resp.valid = CBool(False)
+        resp.valid = False
         Try
             For responseindex = startidx To array1.Length - 2
                 ' Exact equality of Single values; a hit takes the sample as is and skips
@@ -1038,8 +1038,8 @@ NextStat:
                 If array1(responseindex) = compareval Then
                     datapoint2 = array2(responseindex)
                     resp.value = datapoint2
-                    match2 = CBool(True)
-                    resp.valid = CBool(True)
+                    match2 = True
+                    resp.valid = True
                     Exit For
                 End If
                 ' A compareval below array1(startidx) also stops here at the first pair, so that
@@ -1077,10 +1077,10 @@ NextStat:
 
                 End If
                 resp.value = datapoint2
-                resp.valid = CBool(True)
+                resp.valid = True
             End If
             resp.location = responseindex
-            FindValueIncreasing = CBool(True)
+            FindValueIncreasing = True
         Catch ex As Exception
             log.LogException(ex)
         End Try
@@ -1096,19 +1096,19 @@ NextStat:
     Private Function FindValueDecreasing(ByRef array1() As Single, ByRef array2() As Single, compareval As Single, startidx As Integer,
         ByRef resp As FindValueResponseDatum) As Boolean
 
-        FindValueDecreasing = CBool(False)
+        FindValueDecreasing = False
 
         Dim responseindex As Integer
         Dim datapoint2 As Single = 0
-        Dim match2 As Boolean = CBool(False)
-        resp.valid = CBool(False)
+        Dim match2 As Boolean = False
+        resp.valid = False
         Try
             For responseindex = startidx To 1 Step -1
                 If array1(responseindex) = compareval Then
                     datapoint2 = array2(responseindex)
                     resp.value = datapoint2
-                    match2 = CBool(True)
-                    resp.valid = CBool(True)
+                    match2 = True
+                    resp.valid = True
                     Exit For
                 End If
                 If array1(responseindex - 1) > compareval Then
@@ -1141,10 +1141,10 @@ NextStat:
 
                 End If
                 resp.value = datapoint2
-                resp.valid = CBool(True)
+                resp.valid = True
             End If
             resp.location = responseindex
-            FindValueDecreasing = CBool(True)
+            FindValueDecreasing = True
         Catch ex As Exception
             log.LogException(ex)
         End Try
@@ -1159,19 +1159,19 @@ NextStat:
     Private Function FindValueDecreasingDist(ByRef array1() As Single, ByRef array2() As Single, compareval As Single, startidx As Integer,
        ByRef resp As FindValueResponseDatum) As Boolean
 
-        FindValueDecreasingDist = CBool(False)
+        FindValueDecreasingDist = False
 
         Dim responseindex As Integer
         Dim datapoint2 As Single = 0
-        Dim match2 As Boolean = CBool(False)
-        resp.valid = CBool(False)
+        Dim match2 As Boolean = False
+        resp.valid = False
         Try
             For responseindex = startidx To 1 Step -1
                 If array1(responseindex) = compareval Then
                     datapoint2 = array2(responseindex)
                     resp.value = datapoint2
-                    match2 = CBool(True)
-                    resp.valid = CBool(True)
+                    match2 = True
+                    resp.valid = True
                     Exit For
                 End If
                 If array1(responseindex - 1) < compareval Then
@@ -1200,10 +1200,10 @@ NextStat:
 
                 End If
                 resp.value = datapoint2
-                resp.valid = CBool(True)
+                resp.valid = True
             End If
             resp.location = responseindex
-            FindValueDecreasingDist = CBool(True)
+            FindValueDecreasingDist = True
         Catch ex As Exception
             log.LogException(ex)
         End Try
@@ -1347,9 +1347,9 @@ NextStat:
                     ' Relies on Visual Basic converting the cell's string to its characters.
                     Dim strarray() As Char = CType(main.Trials.DataGridView.Rows(i).Cells(0).Value, Char())
                     If CStr(strarray(strarray.Length - 1)) = "+" Then
-                        DataGridView.Rows(i).Selected = CBool(True)
+                        DataGridView.Rows(i).Selected = True
                     Else
-                        DataGridView.Rows(i).Selected = CBool(False)
+                        DataGridView.Rows(i).Selected = False
                     End If
                 Next
             Else
@@ -1357,9 +1357,9 @@ NextStat:
                 For i = 0 To main.Trials.DataGridView.Rows.Count - 1
                     Dim strarray() As Char = CType(main.Trials.DataGridView.Rows(i).Cells(0).Value, Char())
                     If CStr(strarray(strarray.Length - 1)) = "+" Then
-                        DataGridView.Columns(i).Selected = CBool(True)
+                        DataGridView.Columns(i).Selected = True
                     Else
-                        DataGridView.Columns(i).Selected = CBool(False)
+                        DataGridView.Columns(i).Selected = False
                     End If
                 Next
             End If
@@ -1508,10 +1508,10 @@ NextStat:
 
         Try
             If StatsList.ListFormatColumns = True Then
-                StatsList.ListFormatColumns = CBool(False)
+                StatsList.ListFormatColumns = False
                 DataGridView.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
             Else
-                StatsList.ListFormatColumns = CBool(True)
+                StatsList.ListFormatColumns = True
                 DataGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             End If
             statChanged = True
