@@ -135,9 +135,8 @@ Public Class PrintTests
         ' The preview draws its document when it first shows; its pages are counted as they are drawn.
         Dim pages = 0, counts As New List(Of Integer), preview As PrintPreviewDialog = Nothing
         AddHandler m.PrintPreviewDialog1.VisibleChanged, Sub() If m.PrintPreviewDialog1.Visible Then AddHandler m.PrintPreviewDialog1.Document.PrintPage, Sub() pages += 1
-        Dim count As (ready As Func(Of Boolean), act As Action) = (Function() Shown(preview, Function(f) f Is m.PrintPreviewDialog1),
+        Dim count As (ready As Func(Of Boolean), act As Action) = (Function() Shown(preview, Function(f) f Is m.PrintPreviewDialog1) AndAlso pages > 0,
                                                                    Sub()
-                                                                       preview.Refresh()
                                                                        counts.Add(pages)
                                                                        pages = 0
                                                                        preview.Close()
