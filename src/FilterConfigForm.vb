@@ -81,21 +81,21 @@ Public Class FilterConfigForm
             TrimZerosCheckBox.Checked = myfilterprofile.trimZeros
             TrimRangeCheckBox.Checked = myfilterprofile.trimRange
             RangeLimitTextBox.Text = myfilterprofile.trimRangeLimit
-            ' Both groups start disabled. Assigning ProcessDropoutsCheckBox re-enables them
-            ' through its CheckedChanged handlers, which run only when the checked state actually
-            ' changes.
-            TrimControlsEnable(False)
+            ' Both groups follow the profile's dropout setting here, because assigning
+            ' ProcessDropoutsCheckBox runs its CheckedChanged handlers only when the checked state
+            ' actually changes.
+            TrimControlsEnable(myfilterprofile.dropOutProcess)
 
             'Interpolation set by index
             Select Case myfilterprofile.interpolationTypeIndex
                 ' Index 1 is Linear, 2 is Quadratic and 3 is Differences. Any other value leaves
                 ' the current selection as it is.
-                Case 1 : Me.InterpLinearRadioButton.PerformClick()
-                Case 2 : Me.InterpQuadRadioButton.PerformClick()
-                Case 3 : Me.InterpDiffRadioButton.PerformClick()
+                Case 1 : Me.InterpLinearRadioButton.Checked = True
+                Case 2 : Me.InterpQuadRadioButton.Checked = True
+                Case 3 : Me.InterpDiffRadioButton.Checked = True
             End Select
 
-            InterpControlsEnable(False)
+            InterpControlsEnable(myfilterprofile.dropOutProcess)
             ProcessDropoutsCheckBox.Checked = myfilterprofile.dropOutProcess
 
             'External Processing
@@ -115,9 +115,9 @@ Public Class FilterConfigForm
 
             'interp method for statistics - set by index
             Select Case myfilterprofile.statInterpolationTypeIndex
-                Case 1 : Me.StatInterpLinearRadioButton.PerformClick()
-                Case 2 : Me.StatInterpQuadRadioButton.PerformClick()
-                Case 3 : Me.StatInterpDiffRadioButton.PerformClick()
+                Case 1 : Me.StatInterpLinearRadioButton.Checked = True
+                Case 2 : Me.StatInterpQuadRadioButton.Checked = True
+                Case 3 : Me.StatInterpDiffRadioButton.Checked = True
             End Select
 
             'reload opptions

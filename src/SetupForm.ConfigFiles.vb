@@ -133,11 +133,11 @@ Partial Public Class SetupForm
             GetAvailableComPorts()
             'temp code until multiple test types are implemented
             If Main.Config.ATSIIGunUsed Then
-                ' PerformClick raises the Click event, so any Click handler runs as it would for a
-                ' user click; setting Checked would not raise Click.
-                ATSIIGunTypeRadioButton.PerformClick()
+                ' Checked is set rather than PerformClick, which does nothing while the form is
+                ' not yet shown.
+                ATSIIGunTypeRadioButton.Checked = True
             Else
-                ATSGunTypeRadioButton.PerformClick()
+                ATSGunTypeRadioButton.Checked = True
             End If
             ' A stored 0 gives -1, which clears the selection. Anything lower throws, and the
             ' remaining controls are not filled and the changed mark is not cleared.

@@ -181,7 +181,8 @@ Public Class SetupTests
     ' The profile dialog from the Setup dialog's profile button (its group box is hidden in
     ' the designer, so the click is raised on the button). Dropout processing turned off and saved
     ' to a .dpp (the path below the save dialog) leaves a dropout in the run; Factory puts it back
-    ' on; the saved .dpp loaded again is shown and used.
+    ' on, and pressed again keeps its controls enabled; the saved .dpp loaded again is shown and
+    ' used.
     <Fact>
     Public Sub ProfileChangesProcessing()
         Dim dpp = Path.Combine(TempDir(), "nodrops.dpp")
@@ -208,9 +209,11 @@ Public Class SetupTests
                 End Sub)
         Assert.False(m.Config.FilterProfile.dropOutProcess)
         Near(0, dropoutAt45(), 0, "dropout kept")
-        Answer(DialogResult.OK)
+        Answer(DialogResult.OK, DialogResult.OK)
         profile(Sub(f)
                     f.LoadFactoryDefaultButton.PerformClick()
+                    f.LoadFactoryDefaultButton.PerformClick()
+                    Assert.True(f.TrimRepeatedCheckBox.Enabled AndAlso f.InterpLinearRadioButton.Enabled)
                     f.OKButton1.PerformClick()
                 End Sub)
         Near(10 * Tp * 55, dropoutAt45(), 0.001, "interpolated")
