@@ -1505,6 +1505,7 @@ Public Class GraphForm
                     'Set Legend location according to e.SubmenuIndex - 1
                     If config.graphCurrentOnChartLegendLocation <> e.SubmenuIndex - 1 Then
                         config.graphCurrentOnChartLegendLocation = e.SubmenuIndex - 1
+                        Graph.PeLegend.Location = CType(config.graphCurrentOnChartLegendLocation, LegendLocation)
                         BuildLegend()
                     End If
 
